@@ -1,0 +1,6 @@
+''' <summary>
+''' All setup is in the designer; links in the news page cannot navigate.
+''' </summary>
+Public Class frmStart2
+
+End Class
