@@ -22,7 +22,7 @@ Partial Public Class OrderProcedures
 
             ' This is the only output parameter. It is declared but never given a value, and it is
             ' read back once the procedure has run.
-            .Parameters.Add(New SqlParameter("@cBestellNr", SqlDbType.Int))
+            .Parameters.Add(New SqlParameter("@kBestellung", SqlDbType.Int))
 
             .Parameters.Add(New SqlParameter("@kRechnung", SqlDbType.Int))
             .Parameters.Add(New SqlParameter("@kBenutzer", SqlDbType.Int))
@@ -30,7 +30,7 @@ Partial Public Class OrderProcedures
             .Parameters.Add(New SqlParameter("@kText", SqlDbType.Int))
             .Parameters.Add(New SqlParameter("@kKunde", SqlDbType.Int))
 
-            .Parameters.Add(New SqlParameter("@cKundenauftragsnummer", SqlDbType.VarChar, 40))
+            .Parameters.Add(New SqlParameter("@cBestellNr", SqlDbType.VarChar, 40))
 
             .Parameters.Add(New SqlParameter("@cTyp", SqlDbType.Char, 1))
             ' SqlClient cuts input strings to the declared Size. A note longer than 4500
@@ -130,7 +130,7 @@ Partial Public Class OrderProcedures
             .Parameters("@kAdresse").Value = kAdresse
             .Parameters("@kText").Value = kText
             .Parameters("@kKunde").Value = kKunde
-            .Parameters("@cKundenauftragsnummer").Value = cBestellNr
+            .Parameters("@cBestellNr").Value = cBestellNr
             .Parameters("@cTyp").Value = cTyp
             .Parameters("@cAnmerkung").Value = cAnmerkung
             ' dErstellt must fall inside the SQL datetime range. An unset Date lies below that
@@ -209,13 +209,13 @@ Partial Public Class OrderProcedures
             ' The direction has to be Output before ExecuteNonQuery, or the number the procedure
             ' generates is not copied back into the parameter. All the other parameters are set to
             ' Input, which is already the default for a new SqlParameter.
-            .Parameters("@cBestellNr").Direction = ParameterDirection.Output
+            .Parameters("@kBestellung").Direction = ParameterDirection.Output
             .Parameters("@kRechnung").Direction = ParameterDirection.Input
             .Parameters("@kBenutzer").Direction = ParameterDirection.Input
             .Parameters("@kAdresse").Direction = ParameterDirection.Input
             .Parameters("@kText").Direction = ParameterDirection.Input
             .Parameters("@kKunde").Direction = ParameterDirection.Input
-            .Parameters("@cKundenauftragsnummer").Direction = ParameterDirection.Input
+            .Parameters("@cBestellNr").Direction = ParameterDirection.Input
             .Parameters("@cTyp").Direction = ParameterDirection.Input
             .Parameters("@cAnmerkung").Direction = ParameterDirection.Input
             .Parameters("@dErstellt").Direction = ParameterDirection.Input
@@ -286,8 +286,8 @@ Partial Public Class OrderProcedures
         comm.ExecuteNonQuery()
         Conn.Close()
         ' The output value is read after the call has finished. Until then the parameter holds no
-        ' order number.
-        Return comm.Parameters("@cBestellNr").Value
+        ' order key.
+        Return comm.Parameters("@kBestellung").Value
     End Function
 
 End Class

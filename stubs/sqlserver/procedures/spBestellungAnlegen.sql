@@ -1,0 +1,50 @@
+-- Part of the SQL Server stand-in: the ERP's procedure that creates an order and gives back its key.
+-- It takes the order's values under either of two names, @kRechnung or @tbestellung_krechnung.
+-- parameters: @kBestellung = NULL OUTPUT, @kRechnung = NULL, @kBenutzer = NULL, @kAdresse = NULL
+-- parameters: @kText = NULL, @kKunde = NULL, @cBestellNr = NULL, @cTyp = NULL, @cAnmerkung = NULL
+-- parameters: @dErstellt = NULL, @nZahlungsziel = NULL, @kVersandArt = NULL
+-- parameters: @fVersandBruttoPreis = NULL, @fRabatt = NULL, @kInetBestellung = NULL
+-- parameters: @cVersandInfo = NULL, @dVersandt = NULL, @cIdentCode = NULL, @cBeschreibung = NULL
+-- parameters: @cInet = NULL, @dLieferdatum = NULL, @kBestellHinweis = NULL, @cErloeskonto = NULL
+-- parameters: @cWaehrung = NULL, @fFaktor = NULL, @kShop = NULL, @kFirma = NULL, @kLogistik = NULL
+-- parameters: @nPlatform = NULL, @kSprache = NULL, @fGutschein = NULL, @dGedruckt = NULL
+-- parameters: @dMailVersandt = NULL, @cInetBestellnr = NULL, @kZahlungsArt = NULL
+-- parameters: @kLieferAdresse = NULL, @kRechnungsAdresse = NULL, @nIGL = NULL, @nUSTFrei = NULL
+-- parameters: @cStatus = NULL, @dVersandMail = NULL, @dZahlungsMail = NULL, @cUserName = NULL
+-- parameters: @cVerwendungszweck = NULL, @fSkonto = NULL, @kColor = NULL, @nStorno = NULL
+-- parameters: @cModulID = NULL, @nZahlungsTyp = NULL, @nHatUpload = NULL, @fZusatzGewicht = NULL
+-- parameters: @nKomplettAusgeliefert = NULL, @dBezahlt = NULL, @kSplitBestellung = NULL
+-- parameters: @nGesperrt = NULL, @cPUIZahlungsdaten = NULL, @nPrio = NULL, @cAnmerkungIntern = NULL
+-- parameters: @cPersonenbezogeneDaten = NULL, @Geloescht = NULL
+-- parameters: @tbestellung_kbestellung = NULL OUTPUT, @tbestellung_krechnung = NULL
+-- parameters: @tbestellung_kbenutzer = NULL, @tbestellung_kadresse = NULL
+-- parameters: @tbestellung_ktext = NULL, @tbestellung_kkunde = NULL, @tbestellung_cbestellnr = NULL
+-- parameters: @tbestellung_ctyp = NULL, @tbestellung_canmerkung = NULL
+-- parameters: @tbestellung_derstellt = NULL, @tbestellung_nzahlungsziel = NULL
+-- parameters: @tbestellung_kversandart = NULL, @tbestellung_fversandbruttopreis = NULL
+-- parameters: @tbestellung_frabatt = NULL, @tbestellung_kinetbestellung = NULL
+-- parameters: @tbestellung_cversandinfo = NULL, @tbestellung_dversandt = NULL
+-- parameters: @tbestellung_cidentcode = NULL, @tbestellung_cbeschreibung = NULL
+-- parameters: @tbestellung_cinet = NULL, @tbestellung_dlieferdatum = NULL
+-- parameters: @tbestellung_kbestellhinweis = NULL, @tbestellung_cerloeskonto = NULL
+-- parameters: @tbestellung_cwaehrung = NULL, @tbestellung_ffaktor = NULL, @tbestellung_kShop = NULL
+-- parameters: @tBestellung_kFirma = NULL, @tBestellung_kLogistik = NULL
+-- parameters: @tBestellung_nPlatform = NULL, @tBestellung_kSprache = NULL
+-- parameters: @tBestellung_fGutschein = NULL, @tBestellung_dGedruckt = NULL
+-- parameters: @tBestellung_dMailVersandt = NULL, @tBestellung_cInetBestellnr = NULL
+-- parameters: @tBestellung_kZahlungsArt = NULL, @tBestellung_kLieferAdresse = NULL
+-- parameters: @tBestellung_kRechnungsAdresse = NULL, @tBestellung_nIGL = NULL
+-- parameters: @tBestellung_nUSTFrei = NULL, @tBestellung_cStatus = NULL
+-- parameters: @tBestellung_dVersandMail = NULL, @tBestellung_dZahlungsMail = NULL
+-- parameters: @tBestellung_cUserName = NULL, @tBestellung_cVerwendungszweck = NULL
+-- parameters: @tBestellung_fSkonto = NULL, @tBestellung_kColor = NULL, @tBestellung_nStorno = NULL
+-- parameters: @tBestellung_cModulID = NULL, @tBestellung_nZahlungsTyp = NULL
+-- parameters: @tBestellung_nHatUpload = NULL, @tBestellung_fZusatzGewicht = NULL
+-- parameters: @tBestellung_nKomplettAusgeliefert = NULL, @tBestellung_dBezahlt = NULL
+-- parameters: @tBestellung_kSplitBestellung = NULL, @tBestellung_nGesperrt = NULL
+-- parameters: @tBestellung_cPUIZahlungsdaten = NULL, @tBestellung_nPrio = NULL
+-- parameters: @tBestellung_cPseudo = NULL, @tBestellung_cPackliste = NULL
+-- parameters: @tBestellung_nBestellungStatus = NULL
+INSERT INTO tBestellung (kRechnung, kBenutzer, kAdresse, kText, kKunde, cBestellNr, cTyp, cAnmerkung, dErstellt, kVersandArt, kFirma, kSprache, cWaehrung, cInetBestellnr, kZahlungsArt, kLieferAdresse, kRechnungsAdresse, cStatus, cUserName, nStorno)
+VALUES (COALESCE(@kRechnung, @tbestellung_krechnung), COALESCE(@kBenutzer, @tbestellung_kbenutzer), COALESCE(@kAdresse, @tbestellung_kadresse), COALESCE(@kText, @tbestellung_ktext), COALESCE(@kKunde, @tbestellung_kkunde), COALESCE(@cBestellNr, @tbestellung_cbestellnr), COALESCE(@cTyp, @tbestellung_ctyp), COALESCE(@cAnmerkung, @tbestellung_canmerkung), COALESCE(@dErstellt, @tbestellung_derstellt), COALESCE(@kVersandArt, @tbestellung_kversandart), COALESCE(@kFirma, @tBestellung_kFirma), COALESCE(@kSprache, @tBestellung_kSprache), COALESCE(@cWaehrung, @tbestellung_cwaehrung), COALESCE(@cInetBestellnr, @tBestellung_cInetBestellnr), COALESCE(@kZahlungsArt, @tBestellung_kZahlungsArt), COALESCE(@kLieferAdresse, @tBestellung_kLieferAdresse), COALESCE(@kRechnungsAdresse, @tBestellung_kRechnungsAdresse), COALESCE(@cStatus, @tBestellung_cStatus), COALESCE(@cUserName, @tBestellung_cUserName), COALESCE(@nStorno, @tBestellung_nStorno));
+SELECT last_insert_rowid() AS kBestellung, last_insert_rowid() AS tbestellung_kbestellung;

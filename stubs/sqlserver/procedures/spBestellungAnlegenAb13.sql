@@ -1,0 +1,16 @@
+-- Part of the SQL Server stand-in: the ERP's procedure that creates an order (from version 1.3) and gives back its key.
+-- parameters: @kBestellung OUTPUT, @kRechnung, @kBenutzer, @kAdresse, @kText, @kKunde, @cBestellNr
+-- parameters: @cTyp, @cAnmerkung, @dErstellt, @nZahlungsziel, @kVersandArt, @fVersandBruttoPreis
+-- parameters: @fRabatt, @kInetBestellung, @cVersandInfo, @dVersandt, @cIdentCode, @cBeschreibung
+-- parameters: @cInet, @dLieferdatum, @kBestellHinweis, @cErloeskonto, @cWaehrung, @fFaktor, @kShop
+-- parameters: @kFirma, @kLogistik, @nPlatform, @kSprache, @fGutschein, @dGedruckt, @dMailVersandt
+-- parameters: @cInetBestellnr, @kZahlungsArt, @kLieferAdresse, @kRechnungsAdresse, @nIGL, @nUSTFrei
+-- parameters: @cStatus, @dVersandMail, @dZahlungsMail, @cUserName, @cVerwendungszweck, @fSkonto
+-- parameters: @kColor, @nStorno, @cModulID, @nZahlungsTyp, @nHatUpload, @fZusatzGewicht
+-- parameters: @nKomplettAusgeliefert, @dBezahlt, @kSplitBestellung, @cPUIZahlungsdaten, @nPrio
+-- parameters: @cVersandLandISO, @cUstID, @nMaxRetouren_DEPRECATED, @nZahlungsmodell_DEPRECATED
+-- parameters: @cJfoid, @kFulfillmentLieferant, @ckundenauftragsnummer, @nB2B, @cKampagne
+-- parameters: @cKampagneParam, @cKampagneName, @cUserAgent, @cReferrer, @nMaxLiefertage
+INSERT INTO tBestellung (kRechnung, kBenutzer, kAdresse, kText, kKunde, cBestellNr, cTyp, cAnmerkung, dErstellt, kVersandArt, kFirma, kSprache, cWaehrung, cInetBestellnr, kZahlungsArt, kLieferAdresse, kRechnungsAdresse, cStatus, cUserName, nStorno, cKundenauftragsnummer)
+VALUES (@kRechnung, @kBenutzer, @kAdresse, @kText, @kKunde, @cBestellNr, @cTyp, @cAnmerkung, @dErstellt, @kVersandArt, @kFirma, @kSprache, @cWaehrung, @cInetBestellnr, @kZahlungsArt, @kLieferAdresse, @kRechnungsAdresse, @cStatus, @cUserName, @nStorno, @cKundenauftragsnummer);
+SELECT last_insert_rowid() AS kBestellung;
