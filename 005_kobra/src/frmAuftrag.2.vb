@@ -42,9 +42,9 @@ Partial Public Class frmAuftrag
             lblStatus.Text = "Neuer Auftrag"
         Else
 
-            ' The order number is copied before LoadOrderDetails is called.
+            ' The order number is copied before LoadOrderData is called.
             kAuftragsnummer = Form1.fAuftragsnummer
-            LoadOrderDetails()
+            LoadOrderData()
 
         End If
 

@@ -470,4 +470,15 @@ WHERE temp = 'Auftrag' AND AuftragsID = '" & Replace(sBestellnummer, "'", "''") 
         Call LoadCustomerData()
 
     End Sub
+
+    ''' <summary>Lists the files of the folder, each with the icon of its file type.</summary>
+    Private Sub LoadFiles(ordner As String, liste As ListView, bilder As ImageList)
+        liste.Items.Clear()
+        If liste.Columns.Count = 0 Then liste.Columns.Add("Datei", 400)
+        For Each datei In Directory.GetFiles(ordner)
+            Dim endung = Path.GetExtension(datei).ToLowerInvariant()
+            If Not bilder.Images.ContainsKey(endung) Then bilder.Images.Add(endung, Icon.ExtractAssociatedIcon(datei))
+            liste.Items.Add(New ListViewItem(Path.GetFileName(datei), endung) With {.Tag = datei})
+        Next
+    End Sub
 End Class

@@ -360,13 +360,13 @@ Partial Public Class frmAuftrag
                 JTLWAWI3.spBestellungAnlegenAb15(1, Convert.ToInt32(kunde), 0, 0, kKunde, belegnummer, status_, kommentar, Date.Now.ToString(StringLookup.GetString(16382)), 0, 0, 0, 0, 0, "", Nothing, "", StringLookup.GetString(16424), StringLookup.GetString(16424), Nothing, 0, "", StringLookup.GetString(16430), 1, 0, dbid, 0, 1, 1, 0, Nothing, Nothing, txtRefNr.Text, 0, lsid_, rgid_, 0, 0, "", Nothing, Nothing, "", "", 0, bearbeiterid, 0, "", 0, 0, 0, 0, Nothing, 0, 0, "", 0, 0, 0, "", 0, "", "", "", "", "", "", 0, "", "")
 
             ElseIf JTLversion >= StringLookup.GetString(16452) Then
-                JTLWAWI3.spBestellungAnlegenAb13(1, kunde, 0, 0, kKunde, belegnummer, status_, kommentar, Date.Now.ToString(StringLookup.GetString(16382)), 0, 0, 0, 0, 0, "", Nothing, "", StringLookup.GetString(16424), StringLookup.GetString(16424), Nothing, 0, "", StringLookup.GetString(16430), 1, 0, dbid, 0, 1, 1, 0, Nothing, Nothing, txtRefNr.Text, 0, lsid_, rgid_, 0, 0, "", Nothing, Nothing, "", "", 0, bearbeiterid, 0, "", 0, 0, 0, 0, Nothing, 0, 0, "", 0, 0, 0, "", 0, "", "", "", "", "", "", 0)
+                OrderProcedures.spBestellungAnlegenAb13(Form1.DatenbankString, 1, kunde, 0, 0, kKunde, belegnummer, status_, kommentar, Date.Now.ToString(StringLookup.GetString(16382)), 0, 0, 0, 0, 0, "", Nothing, "", StringLookup.GetString(16424), StringLookup.GetString(16424), Nothing, 0, "", StringLookup.GetString(16430), 1, 0, dbid, 0, 1, 1, 0, Nothing, Nothing, txtRefNr.Text, 0, lsid_, rgid_, 0, 0, "", Nothing, Nothing, "", "", 0, bearbeiterid, 0, "", 0, 0, 0, 0, Nothing, 0, 0, "", 0, 0, "", 0, "", "", "", "", "", "", 0, "", "")
 
             ElseIf JTLversion >= StringLookup.GetString(16464) Then
                 JTLWAWI3.spBestellungAnlegenAb12(1, kunde, 0, 0, kKunde, belegnummer, status_, kommentar, Date.Now.ToString(StringLookup.GetString(16382)), 0, 0, 0, 0, 0, "", Nothing, "", StringLookup.GetString(16424), StringLookup.GetString(16424), Nothing, 0, "", StringLookup.GetString(16430), 1, 0, dbid, 0, 1, 1, 0, Nothing, Nothing, txtRefNr.Text, 0, lsid_, rgid_, 0, 0, "", Nothing, Nothing, "", "", 0, bearbeiterid, 0, "", 0, 0, 0, 0, Nothing, 0, 0, "", 0, 0, 0, "", 0, "")
 
             ElseIf JTLversion >= StringLookup.GetString(16476) Then
-                JTLWAWI3.spBestellungAnlegenAb11(1, kunde, 0, 0, kKunde, belegnummer, status_, kommentar, Date.Now.ToString(StringLookup.GetString(16382)), 0, 0, 0, 0, 0, "", Nothing, "", StringLookup.GetString(16424), StringLookup.GetString(16424), Nothing, 0, "", StringLookup.GetString(16430), 1, 0, dbid, 0, 1, 1, 0, Nothing, Nothing, txtRefNr.Text, 0, lsid_, rgid_, 0, 0, "", Nothing, Nothing, "", "", 0, bearbeiterid, 0, "", 0, 0, 0, 0, Nothing, 0, 0, "", 0, 0, 0)
+                OrderProcedures.spBestellungAnlegenAb11(Form1.DatenbankString, 1, kunde, 0, 0, kKunde, belegnummer, status_, kommentar, Date.Now.ToString(StringLookup.GetString(16382)), 0, 0, 0, 0, 0, "", Nothing, "", StringLookup.GetString(16424), StringLookup.GetString(16424), Nothing, 0, "", StringLookup.GetString(16430), 1, 0, dbid, 0, 1, 1, 0, Nothing, Nothing, txtRefNr.Text, 0, lsid_, rgid_, 0, 0, "", Nothing, Nothing, "", "", 0, bearbeiterid, 0, "", 0, 0, 0, 0, Nothing, 0, 0, "", 0, 0)
 
             End If
 
@@ -451,7 +451,7 @@ Partial Public Class frmAuftrag
 
                 'Bestellposition anlegen
                 Dim beschreibung = txtHersteller.Text + StringLookup.GetString(17254) + txtModell.Text + StringLookup.GetString(17264) + txtSN.Text
-                JTLWAWI2.spBestellposAnlegen(0, xauftragnummer, 0, versandid, 1, 0, beschreibung, 0, StringLookup.GetString(7866), 1, Nothing, 0, Nothing, 0, 0, 0, Nothing, Nothing, Nothing, 0, 1, 0, 0)
+                OrderProcedures.spBestellposAnlegen(Form1.DatenbankString, 0, xauftragnummer, 0, versandid, 1, 0, beschreibung, 0, StringLookup.GetString(7866), 1, Nothing, 0, Nothing, 0, 0, 0, Nothing, Nothing, Nothing, 0, 1, 0)
                 Dim sql4 As String = StringLookup.GetString(17282) + neueRGnr + StringLookup.GetString(8160)
                 Dim myCmd4 As New SqlCommand(sql4, con)
                 Try

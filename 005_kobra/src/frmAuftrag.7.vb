@@ -52,7 +52,7 @@ Partial Public Class frmAuftrag
                     sqlC.Close()
                 End Using
                 LoadOrderEntries()
-                LoadOrderDetails()
+                LoadOrderData()
             Else
                 'nichts
             End If
@@ -186,7 +186,7 @@ Partial Public Class frmAuftrag
         lblRepBrutto.Text = dblAnzahl & StringLookup.GetString(19214)
     End Sub
 
-    Private Sub RefreshKva_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tpKVA.Enter
+    Private Sub RefreshKva_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TabKva.Enter
         LoadParts()
         LoadKvaPositions()
     End Sub
@@ -194,6 +194,26 @@ Partial Public Class frmAuftrag
     Private Sub RefreshRepair_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tpReparatur.Enter
         LoadParts()
         LoadRepairPositions()
+    End Sub
+
+    ''' <summary>Stores an entry of the order with its customer, employee and time in Kommentar.</summary>
+    Private Sub AddLogEntry(auftrag As String, kunde As String, mitarbeiter As String, eintrag As String)
+        Using verbindung As New SqlConnection(ConnectionString)
+            Dim befehl As New SqlCommand("INSERT INTO Kommentar (cAuftragsNummer, cKundenNummer, dErstellt, kBenutzer, Kommentar) " &
+                                         "VALUES (@auftrag, @kunde, @erstellt, @benutzer, @kommentar);", verbindung)
+            befehl.Parameters.AddWithValue("@auftrag", If(auftrag, ""))
+            befehl.Parameters.AddWithValue("@kunde", If(kunde, ""))
+            befehl.Parameters.AddWithValue("@erstellt", Date.Now.ToString("yyyy-MM-dd HH:mm:ss"))
+            befehl.Parameters.AddWithValue("@benutzer", If(mitarbeiter, ""))
+            befehl.Parameters.AddWithValue("@kommentar", eintrag)
+            Try
+                verbindung.Open()
+                befehl.ExecuteNonQuery()
+            Catch ex As Exception
+                MsgBox("Fehler: " & ex.Message)
+                Console.WriteLine(ex.Message)
+            End Try
+        End Using
     End Sub
 
 End Class

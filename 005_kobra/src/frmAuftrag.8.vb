@@ -171,7 +171,7 @@ Partial Public Class frmAuftrag
             End Using
             ' The reload shows the new comment and technician on the form.
             Call LoadOrderEntries()
-            Call LoadOrderDetails()
+            Call LoadOrderData()
         End If
     End Sub
 

@@ -94,7 +94,7 @@ Partial Public Class frmAuftrag
     Public Kundenummer As String
 
     Public status As String
-    Public ConnectionString As String
+    Public ConnectionString As String = Form1.DatenbankString
     Public DateiAblage As String
 
 End Class

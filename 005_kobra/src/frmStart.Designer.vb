@@ -24,6 +24,7 @@ Partial Class frmStart
     Private Sub InitializeComponent()
         Me.PictureBox1 = New System.Windows.Forms.PictureBox()
         Me.panUpdate = New System.Windows.Forms.Panel()
+        Me.Button1 = New System.Windows.Forms.Button()
         CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -44,11 +45,21 @@ Partial Class frmStart
         Me.panUpdate.Size = New System.Drawing.Size(256, 100)
         Me.panUpdate.TabIndex = 2
         '
+        'Button1
+        '
+        Me.Button1.Location = New System.Drawing.Point(13, 420)
+        Me.Button1.Name = "Button1"
+        Me.Button1.Size = New System.Drawing.Size(120, 23)
+        Me.Button1.TabIndex = 3
+        Me.Button1.Text = "Feedback"
+        Me.Button1.UseVisualStyleBackColor = True
+        '
         'frmStart
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(1332, 572)
+        Me.Controls.Add(Me.Button1)
         Me.Controls.Add(Me.panUpdate)
         Me.Controls.Add(Me.PictureBox1)
         Me.Name = "frmStart"
@@ -59,4 +70,5 @@ Partial Class frmStart
 
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
     Friend WithEvents panUpdate As System.Windows.Forms.Panel
+    Friend WithEvents Button1 As System.Windows.Forms.Button
 End Class

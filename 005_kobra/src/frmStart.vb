@@ -7,7 +7,7 @@ Public Class frmStart
 
 
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs)
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         ' Opens the feedback page in the default browser.
         System.Diagnostics.Process.Start("https://vendor-feedback.example/feedback/kobra/")
     End Sub

@@ -95,7 +95,7 @@ Public Class SqlContext
         If connection IsNot Nothing Then connection.Dispose()
         attached.Clear()
         DatabaseName = database
-        connection = New SqliteConnection("Data Source=" & FileOf(database))
+        connection = New SqliteConnection("Data Source=" & FileOf(database) & ";Pooling=False")
         connection.Open()
         connection.CreateFunction("getdate", Function() Date.Now.ToString("yyyy-MM-dd HH:mm:ss.fff", Invariant))
     End Sub

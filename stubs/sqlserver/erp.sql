@@ -42,5 +42,5 @@ CREATE TABLE tAdresse (
 -- The web API's repair orders: the users who handle the estimate (teko) and the repair (repko).
 CREATE TABLE JTLWebAPI.dbo.FMS_Auftrag (
     kFMS_Auftrag INT IDENTITY(1,1) PRIMARY KEY,
-    cAuftragsNr VARCHAR(40), kbenutzer_teko INT, kbenutzer_repko INT
+    cAuftragsNr VARCHAR(40), kbenutzer_teko VARCHAR(100), kbenutzer_repko VARCHAR(100)
 );

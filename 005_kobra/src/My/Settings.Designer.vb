@@ -43,6 +43,16 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ConnectionString),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("Data Source=127.0.0.1,14330;Initial Catalog=kobra;User ID=kobra;Password=kobra")>  _
+        Public ReadOnly Property DatenbankString() As String
+            Get
+                Return CType(Me("DatenbankString"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 
