@@ -57,7 +57,7 @@ Partial Public Class frmAuftrag
                         tcAuftrag.TabPages.Remove(TabKva)
                         ' Positions are keyed by the order's Bestellnummer, not by
                         ' kAuftragsnummer, and only rows with temp = 'Auftrag' count.
-                        kPositionen = "SELECT EBR_Auftrag_Positionen.PositionsID FROM [dbo].[EBR_Auftrag_Positionen]
+                        kPositionen = "SELECT EBR_Auftrag_Positionen.PositionsID, RefNr, Anmerkung, Lieferadresse, Lieferadresse2 FROM [dbo].[EBR_Auftrag_Positionen]
 WHERE temp = 'Auftrag' AND AuftragsID = '" & Replace(sBestellnummer, "'", "''") & "'"
                     ElseIf reader("ReparaturArt") = "1" Then
                         chkReparatur.Checked = False
@@ -65,7 +65,7 @@ WHERE temp = 'Auftrag' AND AuftragsID = '" & Replace(sBestellnummer, "'", "''") 
                         chkReparatur.Enabled = False
                         KvaCheckBox.Enabled = False
                         tcAuftrag.TabPages.Remove(tpReparatur)
-                        kPositionen = "SELECT KVA_Positionen_final.PositionsID FROM [dbo].[KVA_Positionen_final]
+                        kPositionen = "SELECT KVA_Positionen_final.PositionsID, RefNr, Anmerkung, Lieferadresse, Lieferadresse2 FROM [dbo].[KVA_Positionen_final]
 WHERE temp = 'Auftrag' AND AuftragsID = '" & Replace(sBestellnummer, "'", "''") & "'"
                     ElseIf reader("ReparaturArt") = "2" Then
                         chkReparatur.Checked = False
@@ -87,10 +87,10 @@ WHERE temp = 'Auftrag' AND AuftragsID = '" & Replace(sBestellnummer, "'", "''") 
                         lvErsatzteileKVA.Enabled = False
                         lvPositionen.Enabled = False
                         cmbKVAMitarbeiter.Enabled = False
-                        kPositionen = "SELECT EBR_Auftrag_Positionen.PositionsID FROM [dbo].[EBR_Auftrag_Positionen]
+                        kPositionen = "SELECT EBR_Auftrag_Positionen.PositionsID, RefNr, Anmerkung, Lieferadresse, Lieferadresse2 FROM [dbo].[EBR_Auftrag_Positionen]
 WHERE temp = 'Auftrag' AND AuftragsID = '" & Replace(sBestellnummer, "'", "''") & "'"
                     ElseIf reader("ReparaturArt") = "3" Then
-                        kPositionen = "SELECT KVA_Positionen_final.PositionsID FROM [dbo].[KVA_Positionen_final]
+                        kPositionen = "SELECT KVA_Positionen_final.PositionsID, RefNr, Anmerkung, Lieferadresse, Lieferadresse2 FROM [dbo].[KVA_Positionen_final]
 WHERE temp = 'Auftrag' AND AuftragsID = '" & Replace(sBestellnummer, "'", "''") & "'"
                         chkReparatur.Checked = False
                         KvaCheckBox.Checked = True
@@ -111,7 +111,7 @@ WHERE temp = 'Auftrag' AND AuftragsID = '" & Replace(sBestellnummer, "'", "''") 
                         lvPositionen.Enabled = False
                         cmbKVAMitarbeiter.Enabled = False
                     ElseIf reader("ReparaturArt") = "4" Then
-                        kPositionen = "SELECT KVA_Positionen_final.PositionsID FROM [dbo].[KVA_Positionen_final]
+                        kPositionen = "SELECT KVA_Positionen_final.PositionsID, RefNr, Anmerkung, Lieferadresse, Lieferadresse2 FROM [dbo].[KVA_Positionen_final]
 WHERE temp = 'Auftrag' AND AuftragsID = '" & Replace(sBestellnummer, "'", "''") & "'"
                         chkReparatur.Checked = False
                         KvaCheckBox.Checked = True
@@ -132,7 +132,7 @@ WHERE temp = 'Auftrag' AND AuftragsID = '" & Replace(sBestellnummer, "'", "''") 
                         lvPositionen.Enabled = False
                         cmbKVAMitarbeiter.Enabled = False
                     ElseIf reader("ReparaturArt") = "5" Then
-                        kPositionen = "SELECT KVA_Positionen_final.PositionsID FROM [dbo].[KVA_Positionen_final]
+                        kPositionen = "SELECT KVA_Positionen_final.PositionsID, RefNr, Anmerkung, Lieferadresse, Lieferadresse2 FROM [dbo].[KVA_Positionen_final]
 WHERE temp = 'Auftrag' AND AuftragsID = '" & Replace(sBestellnummer, "'", "''") & "'"
                         chkReparatur.Checked = False
                         KvaCheckBox.Checked = True
@@ -153,7 +153,7 @@ WHERE temp = 'Auftrag' AND AuftragsID = '" & Replace(sBestellnummer, "'", "''") 
                         lvPositionen.Enabled = False
                         cmbKVAMitarbeiter.Enabled = False
                     ElseIf reader("ReparaturArt") = "6" Then
-                        kPositionen = "SELECT KVA_Positionen_final.PositionsID FROM [dbo].[KVA_Positionen_final]
+                        kPositionen = "SELECT KVA_Positionen_final.PositionsID, RefNr, Anmerkung, Lieferadresse, Lieferadresse2 FROM [dbo].[KVA_Positionen_final]
 WHERE temp = 'Auftrag' AND AuftragsID = '" & Replace(sBestellnummer, "'", "''") & "'"
                         chkReparatur.Checked = False
                         KvaCheckBox.Checked = True
