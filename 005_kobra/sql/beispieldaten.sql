@@ -12,9 +12,9 @@ INSERT INTO Benutzer (cName, nLoginName) VALUES ('Mia Schulz', 'mschulz');
 INSERT INTO kunde VALUES (1001, 'Fahrradhaus Wendt', 'Herr', 'Peter', 'Wendt', 'Hauptstr. 12', '50667', 'Köln', 'Deutschland', '0221 123456', '0170 1234567', 'peter.wendt@kunde.example');
 INSERT INTO kunde VALUES (1002, '', 'Frau', 'Lena', 'Vogel', 'Lindenweg 3', '40210', 'Düsseldorf', 'Deutschland', '0211 987654', '0171 7654321', 'lena.vogel@kunde.example');
 INSERT INTO adressen (kKundennummer, cFirma, cAnrede, cVorname, cName, cStrasse, cPLZ, cOrt, cLand, cTel, cMobil, cMail)
-    VALUES (1001, 'Fahrradhaus Wendt', 'Herr', 'Peter', 'Wendt', 'Hauptstr. 12', '50667', 'Köln', 'Deutschland', '0221 123456', '0170 1234567', 'peter.wendt@kunde.example');
-INSERT INTO adressen (kKundennummer, cFirma, cAnrede, cVorname, cName, cStrasse, cPLZ, cOrt, cLand, cTel, cMobil, cMail)
     VALUES (1001, 'Fahrradhaus Wendt Lager', 'Herr', 'Tom', 'Wendt', 'Industriestr. 7', '50829', 'Köln', 'Deutschland', '0221 123499', '', 'lager@kunde.example');
+INSERT INTO adressen (kKundennummer, cFirma, cAnrede, cVorname, cName, cStrasse, cPLZ, cOrt, cLand, cTel, cMobil, cMail)
+    VALUES (1001, 'Fahrradhaus Wendt', 'Herr', 'Peter', 'Wendt', 'Hauptstr. 12', '50667', 'Köln', 'Deutschland', '0221 123456', '0170 1234567', 'peter.wendt@kunde.example');
 INSERT INTO adressen (kKundennummer, cFirma, cAnrede, cVorname, cName, cStrasse, cPLZ, cOrt, cLand, cTel, cMobil, cMail)
     VALUES (1002, '', 'Frau', 'Lena', 'Vogel', 'Lindenweg 3', '40210', 'Düsseldorf', 'Deutschland', '0211 987654', '0171 7654321', 'lena.vogel@kunde.example');
 INSERT INTO Kundenkontakt VALUES (501, 1001);
@@ -47,9 +47,9 @@ INSERT INTO tblAblauf VALUES ('HWC-4711-0815-2026');
 INSERT INTO AuftragsID VALUES ('A-1001', 501, 1, '2026-12-01 09:30:00', 'B-1001', 1, 1, '1', 'Netzteil', 'Displayglas gesprungen', 'Display defekt', '', NULL, 'True', 'False', 'False', 'False', 'False', NULL, NULL, 'Theke', '');
 INSERT INTO AuftragsID VALUES ('A-1002', 502, 2, '2026-12-03 14:10:00', 'B-1002', 3, 3, '0', '', 'gebraucht', 'Akku lädt nicht', 'Akku bestellt', NULL, 'False', 'True', 'False', 'False', 'False', NULL, NULL, 'Post', 'PK-4411');
 INSERT INTO AuftragsID VALUES ('A-1003', 501, 3, '2026-11-20 11:00:00', 'B-1003', 4, 2, '0', 'Tasche', 'gut', 'Ladebuchse locker', '', NULL, 'False', 'False', 'True', 'False', 'False', NULL, NULL, 'Theke', '');
-INSERT INTO KVA_Positionen_final (AuftragsID, temp, RefNr, Anmerkung, Lieferadresse, Lieferadresse2) VALUES ('B-1001', 'Auftrag', 'REF-1001', 'Vor der Reparatur bitte Kostenvoranschlag erstellen.', 1, 2);
+INSERT INTO KVA_Positionen_final (AuftragsID, temp, RefNr, Anmerkung, Lieferadresse, Lieferadresse2) VALUES ('B-1001', 'Auftrag', 'REF-1001', 'Vor der Reparatur bitte Kostenvoranschlag erstellen.', 2, 1);
 INSERT INTO EBR_Auftrag_Positionen (AuftragsID, temp, RefNr, Anmerkung, Lieferadresse, Lieferadresse2) VALUES ('B-1002', 'Auftrag', 'REF-1002', 'Bitte Gerät reparieren und Funktion prüfen.', 3, 3);
-INSERT INTO EBR_Auftrag_Positionen (AuftragsID, temp, RefNr, Anmerkung, Lieferadresse, Lieferadresse2) VALUES ('B-1003', 'Auftrag', 'REF-1003', 'Ladebuchse getauscht.', 1, 1);
+INSERT INTO EBR_Auftrag_Positionen (AuftragsID, temp, RefNr, Anmerkung, Lieferadresse, Lieferadresse2) VALUES ('B-1003', 'Auftrag', 'REF-1003', 'Ladebuchse getauscht.', 2, 2);
 INSERT INTO Auftrag (cAuftragsNr, kAuftragStatus, cTechniker) VALUES ('A-1001', 1, '');
 INSERT INTO Auftrag (cAuftragsNr, kAuftragStatus, cTechniker) VALUES ('A-1002', 2, 'jkeller');
 INSERT INTO Auftrag (cAuftragsNr, kAuftragStatus, cTechniker) VALUES ('A-1003', 2, 'jkeller');

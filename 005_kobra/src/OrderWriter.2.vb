@@ -213,8 +213,8 @@ Partial Public Class OrderWriter
 
 
         sSqlBestellungAnlage.Parameters("@kBestellung").Value = kBestellung
-        sSqlBestellungAnlage.Parameters("@kBestellung").Direction = ParameterDirection.Input
-        ' Input is the direction for every parameter in this block. The list mirrors the Add
+        sSqlBestellungAnlage.Parameters("@kBestellung").Direction = ParameterDirection.InputOutput
+        ' Input is the direction for every other parameter in this block. The list mirrors the Add
         ' block, so a new procedure parameter should get an Add, a Value and a Direction line.
         sSqlBestellungAnlage.Parameters("@kRechnung").Direction = ParameterDirection.Input
         sSqlBestellungAnlage.Parameters("@kBenutzer").Direction = ParameterDirection.Input

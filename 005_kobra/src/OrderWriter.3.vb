@@ -208,7 +208,7 @@ Partial Public Class OrderWriter
         komJTL.Parameters("@cSprache").Value = DBNull.Value
 
 
-        komJTL.Parameters("@kBestellung").Direction = ParameterDirection.Input
+        komJTL.Parameters("@kBestellung").Direction = ParameterDirection.InputOutput
         komJTL.Parameters("@kRechnung").Direction = ParameterDirection.Input
         komJTL.Parameters("@kBenutzer").Direction = ParameterDirection.Input
         komJTL.Parameters("@kAdresse").Direction = ParameterDirection.Input

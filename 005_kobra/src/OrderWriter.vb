@@ -171,9 +171,9 @@ Partial Public Class OrderWriter
         ausgabe.Parameters("@tBestellung_nBestellungStatus").Value = 0
         ' The key parameter is also the value read back on return.
         ausgabe.Parameters("@tbestellung_kbestellung").Value = kBestellung
-        ' With Direction Input the provider does not write into this parameter after execution.
-        ' Its Value stays the kBestellung passed in.
-        ausgabe.Parameters("@tbestellung_kbestellung").Direction = ParameterDirection.Input
+        ' InputOutput sends the kBestellung passed in, and after execution the parameter holds
+        ' the key that the procedure gives back.
+        ausgabe.Parameters("@tbestellung_kbestellung").Direction = ParameterDirection.InputOutput
         ausgabe.Parameters("@tbestellung_krechnung").Direction = ParameterDirection.Input
         ausgabe.Parameters("@tbestellung_kbenutzer").Direction = ParameterDirection.Input
         ausgabe.Parameters("@tbestellung_kadresse").Direction = ParameterDirection.Input

@@ -262,28 +262,28 @@ WHERE temp = 'Auftrag' AND AuftragsID = '" & Replace(sBestellnummer, "'", "''") 
                     Reparaturstatus = reader("ArtErsatzteil")
                     Dim sFarbe As String = reader("Farbe")
 
-                    ' The label shows the status id, and its colour is picked from the text in the
-                    ' Status column. Names other than the ten listed leave the current BackColor.
-                    lblStatus.Text = reader("id")
-                    If sname = "Blue" Then
+                    ' The label shows the status name in the colour of the Farbe column. Colours
+                    ' other than the ten listed leave the current BackColor.
+                    lblStatus.Text = sname
+                    If sFarbe = "Blue" Then
                         lblStatus.BackColor = Color.Blue
-                    ElseIf sname = "Yellow" Then
+                    ElseIf sFarbe = "Yellow" Then
                         lblStatus.BackColor = Color.Yellow
-                    ElseIf sname = "Gold" Then
+                    ElseIf sFarbe = "Gold" Then
                         lblStatus.BackColor = Color.Gold
-                    ElseIf sname = "Green" Then
+                    ElseIf sFarbe = "Green" Then
                         lblStatus.BackColor = Color.Green
-                    ElseIf sname = "Orange" Then
+                    ElseIf sFarbe = "Orange" Then
                         lblStatus.BackColor = Color.Orange
-                    ElseIf sname = "Cyan" Then
+                    ElseIf sFarbe = "Cyan" Then
                         lblStatus.BackColor = Color.Cyan
-                    ElseIf sname = "Fuchsia" Then
+                    ElseIf sFarbe = "Fuchsia" Then
                         lblStatus.BackColor = Color.Fuchsia
-                    ElseIf sname = "Red" Then
+                    ElseIf sFarbe = "Red" Then
                         lblStatus.BackColor = Color.Red
-                    ElseIf sname = "Silver" Then
+                    ElseIf sFarbe = "Silver" Then
                         lblStatus.BackColor = Color.Silver
-                    ElseIf sname = "Violet" Then
+                    ElseIf sFarbe = "Violet" Then
                         lblStatus.BackColor = Color.Violet
                     End If
                 Loop

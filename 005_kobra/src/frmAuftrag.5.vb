@@ -229,25 +229,25 @@ Partial Public Class frmAuftrag
     Private Sub LoadOrderEntries()
         ' Cleared first so that entering the tab again does not append duplicate rows.
         lvEintraege2.Items.Clear()
-        Dim sqlAuftrag As String = "SELECT kAuftrag, " &
-                    "kAuftragsnummer, " &
-                    "cAuftragsnr " &
-                    "FROM Auftrag " &
-                    "WHERE cAuftragsnr = @cAuftragsnr"
+        Dim sqlAuftrag As String = "SELECT dErstellt, " &
+                    "Kommentar, " &
+                    "kBenutzer " &
+                    "FROM Kommentar " &
+                    "WHERE cAuftragsNummer = @cAuftragsnr"
         Try
             Using cnDb As New SqlConnection(ConnectionString)
                 Dim cmd As New SqlCommand(sqlAuftrag, cnDb)
-                ' Entries are matched on cAuftragsnr against kAuftragsnummer. The list columns
-                ' follow the SELECT order: kAuftrag, kAuftragsnummer, cAuftragsnr.
+                ' Entries are matched on cAuftragsNummer against kAuftragsnummer. The list columns
+                ' follow the SELECT order: when, entry, by.
                 cmd.Parameters.AddWithValue("@cAuftragsnr", kAuftragsnummer)
                 cnDb.Open()
 
                 Dim reader As SqlDataReader = cmd.ExecuteReader()
 
                 While reader.Read()
-                    Dim lvitm = lvEintraege2.Items.Add(reader("kAuftrag"))
-                    lvitm.SubItems.Add(reader("kAuftragsnummer"))
-                    lvitm.SubItems.Add(reader("cAuftragsnr"))
+                    Dim lvitm = lvEintraege2.Items.Add(reader("dErstellt"))
+                    lvitm.SubItems.Add(reader("Kommentar"))
+                    lvitm.SubItems.Add(reader("kBenutzer"))
                 End While
 
                 cnDb.Close()

@@ -97,3 +97,46 @@ Public Module Ui
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
 End Module
+
+''' <summary>How the tests reach the order form and raise the events that have no PerformClick.</summary>
+Public Module OrderForm
+
+    ''' <summary>Opens the order from the search page, as a user does.</summary>
+    Public Function OpenOrder(main As Form1, nummer As String) As frmAuftrag
+        main.mnuSuche.PerformClick()
+        Dim suche = Page(Of Suche)(main)
+        suche.lvAuftraege.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = nummer).Selected = True
+        suche.cmdOeffnen.PerformClick()
+        Return Page(Of frmAuftrag)(main)
+    End Function
+
+    ''' <summary>Opens a new order from the menu, for the customer chosen before ("" for none).</summary>
+    Public Function NewOrder(main As Form1, kunde As String) As frmAuftrag
+        Form1.fKundennummer = kunde
+        main.mnuAuftragNeu.PerformClick()
+        Return Page(Of frmAuftrag)(main)
+    End Function
+
+    ''' <summary>Raises a protected On... event method of a control, as a click of the user does.</summary>
+    Public Sub Raise(control As Control, method As String, e As EventArgs)
+        control.GetType().GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(control, {e})
+    End Sub
+
+    ''' <summary>
+    ''' Mono's Process.Start runs a "mailto:..." address as a program found in PATH before it asks
+    ''' the desktop; this puts one there that notes how it was called. Returns the file of notes.
+    ''' </summary>
+    Public Function CatchMailto(address As String) As String
+        Dim folder = Path.Combine(Path.GetTempPath(), "kobra.Tests.mailto")
+        Directory.CreateDirectory(folder)
+        Dim notes = Path.Combine(folder, "aufgerufen")
+        File.Delete(notes)
+        Dim handler = Path.Combine(folder, "mailto:" & address)
+        File.WriteAllText(handler, "#!/bin/sh" & vbLf & "echo ""$0"" >> '" & notes & "'" & vbLf)
+        Process.Start("chmod", "+x """ & handler & """").WaitForExit()
+        If Not Environment.GetEnvironmentVariable("PATH").StartsWith(folder) Then
+            Environment.SetEnvironmentVariable("PATH", folder & ":" & Environment.GetEnvironmentVariable("PATH"))
+        End If
+        Return notes
+    End Function
+End Module
