@@ -4,7 +4,7 @@ Imports StringResources
 Partial Public Class frmAuftrag
     Inherits System.Windows.Forms.Form
 
-    Private Sub SaveNoteButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdEintrag.Click
+    Private Sub SaveNoteButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdEintrag.Click, Button3.Click
         If txtEintrag.Text <> "" Then
             AddLogEntry(kAuftragsnummer, kKunde, Me.cmbMitarbeiter.SelectedItem, txtEintrag.Text)
             txtEintrag.Text = ""

@@ -1411,6 +1411,7 @@ Partial Class frmAuftrag
         Me.lvPositionen.GridLines = true
         Me.lvPositionen.HideSelection = false
         Me.lvPositionen.Location = New System.Drawing.Point(6, 19)
+        Me.lvPositionen.ContextMenuStrip = Me.MenuKVA
         Me.lvPositionen.Name = "lvPositionen"
         Me.lvPositionen.Size = New System.Drawing.Size(754, 213)
         Me.lvPositionen.TabIndex = 0
@@ -1683,6 +1684,7 @@ Partial Class frmAuftrag
         Me.lvPosisReparatur.GridLines = true
         Me.lvPosisReparatur.HideSelection = false
         Me.lvPosisReparatur.Location = New System.Drawing.Point(6, 19)
+        Me.lvPosisReparatur.ContextMenuStrip = Me.MenuREP
         Me.lvPosisReparatur.Name = "lvPosisReparatur"
         Me.lvPosisReparatur.Size = New System.Drawing.Size(754, 213)
         Me.lvPosisReparatur.TabIndex = 5
@@ -1738,6 +1740,7 @@ Partial Class frmAuftrag
         Me.lvDateien.LabelEdit = true
         Me.lvDateien.LargeImageList = Me.imgList
         Me.lvDateien.Location = New System.Drawing.Point(3, 3)
+        Me.lvDateien.ContextMenuStrip = Me.MenuDatei
         Me.lvDateien.Name = "lvDateien"
         Me.lvDateien.Size = New System.Drawing.Size(1098, 355)
         Me.lvDateien.TabIndex = 0

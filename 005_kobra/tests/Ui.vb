@@ -117,8 +117,8 @@ Public Module OrderForm
         Return Page(Of frmAuftrag)(main)
     End Function
 
-    ''' <summary>Raises a protected On... event method of a control, as a click of the user does.</summary>
-    Public Sub Raise(control As Control, method As String, e As EventArgs)
+    ''' <summary>Raises a protected On... event method of a control or menu item, as a click of the user does.</summary>
+    Public Sub Raise(control As Object, method As String, e As EventArgs)
         control.GetType().GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(control, {e})
     End Sub
 
