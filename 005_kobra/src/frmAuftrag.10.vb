@@ -47,23 +47,8 @@ Partial Public Class frmAuftrag
 
     ''' <summary>Stores the part of the boxes as a position of the order; False when quantity or price is no number.</summary>
     Private Function AddPosition(auftrag As String, artikelNr As TextBox, artikelName As TextBox, menge As TextBox, preis As TextBox) As Boolean
-        Try
-            Using verbindung As New SqlConnection(ConnectionString)
-                Dim befehl As New SqlCommand("INSERT INTO Auftragspositionen (kAuftrag, cArtNr, cName, fVKNetto, fAnzahl) " &
-                                             "VALUES (@auftrag, @artnr, @name, @netto, @anzahl);", verbindung)
-                befehl.Parameters.AddWithValue("@auftrag", If(auftrag, ""))
-                befehl.Parameters.AddWithValue("@artnr", artikelNr.Text)
-                befehl.Parameters.AddWithValue("@name", artikelName.Text)
-                befehl.Parameters.AddWithValue("@netto", CDec(preis.Text))
-                befehl.Parameters.AddWithValue("@anzahl", CDec(menge.Text))
-                verbindung.Open()
-                befehl.ExecuteNonQuery()
-            End Using
-        Catch ex As Exception
-            MsgBox("Fehler: " & ex.Message)
-            Console.WriteLine(ex.Message)
-            Return False
-        End Try
+        If Not ChangePositions("INSERT INTO Auftragspositionen (kAuftrag, cArtNr, cName, fVKNetto, fAnzahl) VALUES (@p0, @p1, @p2, @p3, @p4);",
+                               Function() {If(auftrag, ""), artikelNr.Text, artikelName.Text, CDec(preis.Text), CDec(menge.Text)}) Then Return False
         For Each feld In {artikelNr, artikelName, menge, preis}
             feld.Text = ""
         Next
@@ -73,10 +58,18 @@ Partial Public Class frmAuftrag
     ''' <summary>Deletes the chosen position of the list (its first column holds the key); False when none is chosen.</summary>
     Private Function DeletePosition(liste As ListView) As Boolean
         If liste.SelectedItems.Count = 0 Then Return False
+        Return ChangePositions("DELETE FROM Auftragspositionen WHERE kPosition = @p0;", Function() {liste.SelectedItems(0).Text})
+    End Function
+
+    ''' <summary>Runs the statement with the values as @p0, @p1 ...; on an error it shows the message and gives False.</summary>
+    Private Function ChangePositions(sql As String, werte As Func(Of Object())) As Boolean
         Try
             Using verbindung As New SqlConnection(ConnectionString)
-                Dim befehl As New SqlCommand("DELETE FROM Auftragspositionen WHERE kPosition = @position;", verbindung)
-                befehl.Parameters.AddWithValue("@position", liste.SelectedItems(0).Text)
+                Dim befehl As New SqlCommand(sql, verbindung)
+                Dim parameter = werte()
+                For i = 0 To parameter.Length - 1
+                    befehl.Parameters.AddWithValue("@p" & i, parameter(i))
+                Next
                 verbindung.Open()
                 befehl.ExecuteNonQuery()
             End Using
