@@ -61,7 +61,7 @@ Public Class HandlerTests
 
     <Fact>
     Public Sub DeleteMenuDeletesTheChosenFileAndListsTheFolderAgain()
-        Dim ordner = "/tmp/kobra-dateien/2026/12/A-1002"
+        Dim ordner = Path.Combine(db.Dateiablage, "2026", "12", "A-1002")
         If Directory.Exists(ordner) Then Directory.Delete(ordner, True)
         Directory.CreateDirectory(ordner)
         File.WriteAllText(Path.Combine(ordner, "Foto.jpg"), "x")

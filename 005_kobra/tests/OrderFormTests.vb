@@ -28,7 +28,7 @@ Public Class OrderFormTests
 
     <Fact>
     Public Sub OpenOrderShowsItsRowDeviceCustomerPositionsAddressesAndFiles()
-        Dim ordner = "/tmp/kobra-dateien/2026/12/A-1001"
+        Dim ordner = Path.Combine(db.Dateiablage, "2026", "12", "A-1001")
         Directory.CreateDirectory(ordner)
         File.WriteAllText(Path.Combine(ordner, "Kaufbeleg.txt"), "Beleg")
         WithMainWindow(db, Sub(main)
@@ -111,7 +111,7 @@ Public Class OrderFormTests
                                    Assert.DoesNotContain(auftrag.tpDateien, auftrag.tcAuftrag.TabPages.Cast(Of TabPage)())
                                End Sub)
         Finally
-            db.Execute("UPDATE Pfad SET ServerPfad = '/tmp/kobra-dateien' WHERE id = 1")
+            db.Execute("UPDATE Pfad SET ServerPfad = @p0 WHERE id = 1", db.Dateiablage)
         End Try
     End Sub
 

@@ -2,12 +2,19 @@ Imports System.Reflection
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-''' <summary>The stand-in's database "erp" with the ERP's tables, kobra's schema and the sample data.</summary>
+''' <summary>
+''' The stand-in's database "erp" with the ERP's tables, kobra's schema and the sample data; the
+''' file root of the orders is a folder of its own.
+''' </summary>
 Public Class KobraDatabase
     Inherits SqlServerFixture
 
+    Public ReadOnly Dateiablage As String = Path.Combine(Path.GetTempPath(), "kobra.Tests.dateien-" & Guid.NewGuid().ToString("N"))
+
     Public Sub New()
         MyBase.New({"erp", "005_kobra/sql/schema.sql", "erp", "005_kobra/sql/beispieldaten.sql"})
+        Directory.CreateDirectory(Dateiablage)
+        Execute("UPDATE Pfad SET ServerPfad = @p0 WHERE id = 1", Dateiablage)
     End Sub
 End Class
 
