@@ -6,7 +6,7 @@ set -eu
 cd "$(dirname "$0")/.."
 dotnet build Projects.slnx -nologo -v q
 data=$(mktemp -d)
-mkdir -p /tmp/kobra-dateien
+mkdir -p /tmp/kobra-dateien /tmp/kobra-mail
 dotnet stubs/sqlserver/bin/Debug/net10.0/sqlserver.dll --port 14330 --data "$data" --parent $$ \
   --load kobra stubs/sqlserver/erp.sql --load kobra 005_kobra/sql/schema.sql --load kobra 005_kobra/sql/beispieldaten.sql &
 until (echo > /dev/tcp/127.0.0.1/14330) 2>/dev/null; do sleep 0.2; done
