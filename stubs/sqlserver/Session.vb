@@ -185,16 +185,15 @@ Public Class Session
         Dim nameLength = r.ReadUInt16()
         Dim name = If(nameLength = &HFFFF, If(r.ReadUInt16() = 10, "sp_executesql", "?"), r.ReadUnicode(nameLength))
         r.ReadUInt16()
-        Dim parameters As New List(Of RpcParameter)
-        While Not r.AtEnd
-            Dim p As New RpcParameter With {.Name = r.ReadBVarChar(), .Status = r.ReadByte()}
-            p.Type = TdsType.Read(r)
-            p.Value = p.Type.ReadValue(r)
-            parameters.Add(p)
-        End While
-
         Dim w As New TdsWriter()
         Try
+            Dim parameters As New List(Of RpcParameter)
+            While Not r.AtEnd
+                Dim p As New RpcParameter With {.Name = r.ReadBVarChar(), .Status = r.ReadByte()}
+                p.Type = TdsType.Read(r)
+                p.Value = p.Type.ReadValue(r)
+                parameters.Add(p)
+            End While
             If name.Equals("sp_executesql", StringComparison.OrdinalIgnoreCase) Then
                 Dim values = parameters.Skip(2).ToDictionary(Function(p) p.Bare, Function(p) p.Value, StringComparer.OrdinalIgnoreCase)
                 RunStatements(CStr(parameters(0).Value), values, w, &HFF)
