@@ -49,7 +49,9 @@ Public Class Session
                     End Select
                 End SyncLock
             Loop
-        Catch ex As IOException
+        Catch ex As Exception
+            ' The client went away, or sent what the stand-in cannot take: its connection ends.
+            If Not TypeOf ex Is IOException Then Console.Error.WriteLine(ex.Message)
         Finally
             stream.Dispose()
             If context IsNot Nothing Then context.Dispose()
