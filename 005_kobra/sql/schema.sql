@@ -49,9 +49,3 @@ CREATE TABLE Kommentar (
 CREATE TABLE Benutzer (kBenutzer INT IDENTITY(1,1) PRIMARY KEY, cName VARCHAR(100), nLoginName VARCHAR(100));
 CREATE TABLE tblLizenzserver (cEmail VARCHAR(255), APIKey VARCHAR(100));
 CREATE TABLE tblAblauf (HWC2 VARCHAR(100));
--- The parts of an order's estimate (kAuftrag: its Kundenauftrag) and repair (kAuftrag: the key of its
--- position), as the estimate and repair tabs add them; fMwSt is the VAT rate in percent.
-CREATE TABLE Auftragspositionen (
-    kPosition INT IDENTITY(1,1) PRIMARY KEY, kAuftrag VARCHAR(40), cArtNr VARCHAR(100), cName VARCHAR(255),
-    fVKNetto DECIMAL(18,4), fMwSt DECIMAL(5,2) DEFAULT 19, fAnzahl DECIMAL(18,4), cVerfuegbar VARCHAR(50)
-);

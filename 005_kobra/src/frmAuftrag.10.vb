@@ -1,4 +1,3 @@
-Imports System.Data.SqlClient
 Imports System.IO
 
 Partial Public Class frmAuftrag
@@ -22,19 +21,19 @@ Partial Public Class frmAuftrag
     End Sub
 
     Private Sub AddKvaPosition(sender As Object, e As EventArgs) Handles cmdHinzu.Click
-        If AddPosition(kkauftrag, txtArtikelNr, txtArtikelName, txtMenge, txtArtikelpreis) Then LoadKvaPositions()
+        AddPosition(kkauftrag, txtArtikelNr, txtArtikelName, txtMenge, txtArtikelpreis, AddressOf LoadKvaPositions)
     End Sub
 
     Private Sub AddRepairPosition(sender As Object, e As EventArgs) Handles cmdHinzuRep.Click
-        If AddPosition(kBestellung, txtArtikelNrRep, txtArtikelNameRep, txtMengeRep, txtArtikelPreisRep) Then LoadRepairPositions()
+        AddPosition(kBestellung, txtArtikelNrRep, txtArtikelNameRep, txtMengeRep, txtArtikelPreisRep, AddressOf LoadRepairPositions)
     End Sub
 
     Private Sub DeleteKvaPosition(sender As Object, e As EventArgs) Handles PositionLöschenToolStripMenuItem.Click
-        If DeletePosition(lvPositionen) Then LoadKvaPositions()
+        DeletePosition(lvPositionen, AddressOf LoadKvaPositions)
     End Sub
 
     Private Sub DeleteRepairPosition(sender As Object, e As EventArgs) Handles PositionLöschenToolStripMenuItem1.Click
-        If DeletePosition(lvPosisReparatur) Then LoadRepairPositions()
+        DeletePosition(lvPosisReparatur, AddressOf LoadRepairPositions)
     End Sub
 
     Private Sub UpdateRepairStatus(sender As Object, e As EventArgs) Handles cmdRepStatus.Click
@@ -45,40 +44,25 @@ Partial Public Class frmAuftrag
         End If
     End Sub
 
-    ''' <summary>Stores the part of the boxes as a position of the order; False when quantity or price is no number.</summary>
-    Private Function AddPosition(auftrag As String, artikelNr As TextBox, artikelName As TextBox, menge As TextBox, preis As TextBox) As Boolean
-        If Not ChangePositions("INSERT INTO Auftragspositionen (kAuftrag, cArtNr, cName, fVKNetto, fAnzahl) VALUES (@p0, @p1, @p2, @p3, @p4);",
-                               Function() {If(auftrag, ""), artikelNr.Text, artikelName.Text, CDec(preis.Text), CDec(menge.Text)}) Then Return False
-        For Each feld In {artikelNr, artikelName, menge, preis}
-            feld.Text = ""
-        Next
-        Return True
-    End Function
-
-    ''' <summary>Deletes the chosen position of the list (its first column holds the key); False when none is chosen.</summary>
-    Private Function DeletePosition(liste As ListView) As Boolean
-        If liste.SelectedItems.Count = 0 Then Return False
-        Return ChangePositions("DELETE FROM Auftragspositionen WHERE kPosition = @p0;", Function() {liste.SelectedItems(0).Text})
-    End Function
-
-    ''' <summary>Runs the statement with the values as @p0, @p1 ...; on an error it shows the message and gives False.</summary>
-    Private Function ChangePositions(sql As String, werte As Func(Of Object())) As Boolean
+    ''' <summary>Adds the part of the boxes as a position of the ERP order, then loads the list again.</summary>
+    Private Sub AddPosition(bestellung As String, artikelNr As TextBox, artikelName As TextBox, menge As TextBox, preis As TextBox, laden As Action)
         Try
-            Using verbindung As New SqlConnection(ConnectionString)
-                Dim befehl As New SqlCommand(sql, verbindung)
-                Dim parameter = werte()
-                For i = 0 To parameter.Length - 1
-                    befehl.Parameters.AddWithValue("@p" & i, parameter(i))
-                Next
-                verbindung.Open()
-                befehl.ExecuteNonQuery()
-            End Using
+            OrderProcedures.spBestellposAnlegen(Form1.DatenbankString, 0, bestellung, 0, 0, CDec(menge.Text), 0, artikelName.Text, CDec(preis.Text), artikelNr.Text, 1, Nothing, 0, Nothing, 0, 0, 0, Nothing, Nothing, Nothing, 0, 1, 0)
+            laden()
         Catch ex As Exception
             MsgBox("Fehler: " & ex.Message)
-            Console.WriteLine(ex.Message)
-            Return False
         End Try
-        Return True
-    End Function
+    End Sub
+
+    ''' <summary>Deletes the chosen position of the list (its first column holds the key), then loads the list again.</summary>
+    Private Sub DeletePosition(liste As ListView, laden As Action)
+        If liste.SelectedItems.Count = 0 Then Exit Sub
+        Try
+            OrderProcedures.spBestellposLoeschen(Form1.DatenbankString, liste.SelectedItems(0).Text)
+            laden()
+        Catch ex As Exception
+            MsgBox("Fehler: " & ex.Message)
+        End Try
+    End Sub
 
 End Class

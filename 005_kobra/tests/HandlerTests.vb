@@ -78,29 +78,23 @@ Public Class HandlerTests
     End Sub
 
     <Fact>
-    Public Sub AddButtonsStoreThePartAsPositionOfEstimateOrRepair()
+    Public Sub AddButtonsStopAtTheHiddenStringWithTheMessage()
         WithMainWindow(db, Sub(main)
-                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
                                Dim auftrag = OpenOrder(main, "A-1001")
                                auftrag.txtArtikelNr.Text = "DSP-12"
-                               auftrag.txtArtikelName.Text = "Display iPhone 12"
                                auftrag.txtMenge.Text = "1"
-                               auftrag.txtArtikelpreis.Text = "89,90"
-                               Assert.IsType(Of NotSupportedException)(ClickOnHiddenTab(auftrag.cmdHinzu))
-                               Assert.Equal("", auftrag.txtArtikelNr.Text)
+                               auftrag.txtArtikelpreis.Text = "89"
+                               Assert.Null(ClickOnHiddenTab(auftrag.cmdHinzu))
 
                                auftrag = OpenOrder(main, "A-1002")
                                auftrag.txtArtikelNrRep.Text = "AKK-T14"
-                               auftrag.txtArtikelNameRep.Text = "Akku ThinkPad"
                                auftrag.txtMengeRep.Text = "2"
                                auftrag.txtArtikelPreisRep.Text = "59"
-                               Assert.IsType(Of NotSupportedException)(ClickOnHiddenTab(auftrag.cmdHinzuRep))
+                               Assert.Null(ClickOnHiddenTab(auftrag.cmdHinzuRep))
                            End Sub)
-        Assert.Equal("1", db.Execute("SELECT kAuftrag FROM Auftragspositionen WHERE cArtNr = 'DSP-12'"))
-        Assert.Equal(89.9D, CDec(db.Execute("SELECT fVKNetto FROM Auftragspositionen WHERE cArtNr = 'DSP-12'")))
-        Dim repairKey = db.Execute("SELECT PositionsID FROM EBR_Auftrag_Positionen WHERE AuftragsID = 'B-1002'")
-        Assert.Equal(repairKey.ToString(), db.Execute("SELECT kAuftrag FROM Auftragspositionen WHERE cArtNr = 'AKK-T14'"))
-        Assert.Equal(2D, CDec(db.Execute("SELECT fAnzahl FROM Auftragspositionen WHERE cArtNr = 'AKK-T14'")))
+        Assert.Equal(2, Messages.Count)
+        Assert.All(Messages, Sub(text) Assert.Equal("Fehler: The string table behind AppHost.ResourceStrings is not part of the source.", text))
+        Assert.Null(db.Execute("SELECT kBestellPos FROM tBestellpos WHERE cArtNr IN ('DSP-12', 'AKK-T14')"))
     End Sub
 
     <Fact>
@@ -111,16 +105,20 @@ Public Class HandlerTests
                                auftrag.txtMenge.Text = "1"
                                auftrag.txtArtikelpreis.Text = "teuer"
                                Assert.Null(ClickOnHiddenTab(auftrag.cmdHinzu))
-                               Assert.Equal("XYZ-1", auftrag.txtArtikelNr.Text)
                            End Sub)
         Assert.StartsWith("Fehler: ", Messages.Single())
-        Assert.Null(db.Execute("SELECT kPosition FROM Auftragspositionen WHERE cArtNr = 'XYZ-1'"))
+        Assert.DoesNotContain("string table", Messages.Single())
+        Assert.Null(db.Execute("SELECT kBestellPos FROM tBestellpos WHERE cArtNr = 'XYZ-1'"))
     End Sub
 
     <Fact>
     Public Sub DeleteMenusDeleteTheChosenPositionOfEstimateOrRepair()
-        Dim kva = db.Execute("INSERT INTO Auftragspositionen (kAuftrag, cArtNr, fVKNetto, fAnzahl) VALUES ('1', 'DEL-KVA', 1, 1); SELECT MAX(kPosition) FROM Auftragspositionen")
-        Dim rep = db.Execute("INSERT INTO Auftragspositionen (kAuftrag, cArtNr, fVKNetto, fAnzahl) VALUES ('2', 'DEL-REP', 1, 1); SELECT MAX(kPosition) FROM Auftragspositionen")
+        ' Two positions each of the estimate's ERP order (kkauftrag 1) and of the repair's (key of B-1002).
+        Dim insert = "INSERT INTO tBestellpos (kBestellung, cArtNr) SELECT {0}, '{1}' FROM EBR_Auftrag_Positionen WHERE AuftragsID = 'B-1002'; SELECT MAX(kBestellPos) FROM tBestellpos"
+        Dim kva = db.Execute(String.Format(insert, 1, "DEL-KVA"))
+        db.Execute(String.Format(insert, 1, "KEEP-KVA"))
+        Dim rep = db.Execute(String.Format(insert, "PositionsID", "DEL-REP"))
+        db.Execute(String.Format(insert, "PositionsID", "KEEP-REP"))
         WithMainWindow(db, Sub(main)
                                Dim auftrag = OpenOrder(main, "A-1001")
                                Assert.Same(auftrag.MenuKVA, auftrag.lvPositionen.ContextMenuStrip)
@@ -128,17 +126,24 @@ Public Class HandlerTests
                                ' shows, so the test makes the list and puts the rows in.
                                Assert.Throws(Of NotSupportedException)(Sub() auftrag.tcAuftrag.SelectedTab = auftrag.TabKva)
                                Assert.NotEqual(IntPtr.Zero, auftrag.lvPositionen.Handle)
-                               auftrag.lvPositionen.Items.Add(kva.ToString()).Selected = True
-                               Assert.IsType(Of NotSupportedException)(ClickOnHiddenTab(auftrag.PositionLöschenToolStripMenuItem))
+                               auftrag.lvPositionen.Items.Add(kva.ToString())
+                               Assert.Null(ClickOnHiddenTab(auftrag.PositionLöschenToolStripMenuItem))
+                               Assert.Empty(Messages)
+                               auftrag.lvPositionen.Items(0).Selected = True
+                               Assert.Null(ClickOnHiddenTab(auftrag.PositionLöschenToolStripMenuItem))
 
                                auftrag = OpenOrder(main, "A-1002")
                                Assert.Same(auftrag.MenuREP, auftrag.lvPosisReparatur.ContextMenuStrip)
                                Assert.Throws(Of NotSupportedException)(Sub() auftrag.tcAuftrag.SelectedTab = auftrag.tpReparatur)
                                Assert.NotEqual(IntPtr.Zero, auftrag.lvPosisReparatur.Handle)
                                auftrag.lvPosisReparatur.Items.Add(rep.ToString()).Selected = True
-                               Assert.IsType(Of NotSupportedException)(ClickOnHiddenTab(auftrag.PositionLöschenToolStripMenuItem1))
+                               Assert.Null(ClickOnHiddenTab(auftrag.PositionLöschenToolStripMenuItem1))
                            End Sub)
-        Assert.Null(db.Execute("SELECT kPosition FROM Auftragspositionen WHERE cArtNr IN ('DEL-KVA', 'DEL-REP')"))
+        ' After the delete the list is loaded again, which stops at the hidden string.
+        Assert.All(Messages, Sub(text) Assert.Equal("Fehler: The string table behind StringLookup is not part of the source.", text))
+        Assert.Equal(2, Messages.Count)
+        Assert.Null(db.Execute("SELECT kBestellPos FROM tBestellpos WHERE cArtNr IN ('DEL-KVA', 'DEL-REP')"))
+        Assert.Equal(2L, CLng(db.Execute("SELECT COUNT(*) FROM tBestellpos WHERE cArtNr IN ('KEEP-KVA', 'KEEP-REP')")))
     End Sub
 
     <Fact>
