@@ -51,7 +51,7 @@ Partial Public Class OrderProcedures
         ' executes. This applies to every TinyInt parameter here.
         cmd.Parameters.Add(New SqlParameter(StringDecode("10ZkQl4JM0JNfc"), SqlDbType.TinyInt))
         cmd.Parameters.Add(New SqlParameter(StringDecode("10ZMDIoIVzP3d"), SqlDbType.Int))
-        cmd.Parameters.Add(New SqlParameter(StringDecode("10Zh6q5SLfOvR"), SqlDbType.Int))
+        cmd.Parameters.Add(New SqlParameter(StringDecode("10Zh6q5SLfOvR"), SqlDbType.Decimal, 28, 15))
         cmd.Parameters.Add(New SqlParameter(StringDecode("10ZxG8vLaQFA8v8nyaYxvP5Y"), SqlDbType.Decimal, 28, 15))
         cmd.Parameters.Add(New SqlParameter(StringDecode("10ZRnP1CPGp4O"), SqlDbType.Int))
         cmd.Parameters.Add(New SqlParameter(StringDecode("10Zh6q5RD923GwS"), SqlDbType.VarChar, 255))
@@ -237,10 +237,14 @@ Partial Public Class OrderProcedures
         ' A bad connection string or an unreachable server throws here. Nothing in this method
         ' catches that exception, so it reaches the caller, and no order is created.
         conn.Open()
-        cmd.ExecuteNonQuery()
-        ' The output value is only filled in after ExecuteNonQuery has returned. If the procedure
-        ' never assigns it, Value is DBNull rather than a number.
-        Return cmd.Parameters(StringDecode("10ZGueQd7=")).Value
+        Try
+            cmd.ExecuteNonQuery()
+            ' The output value is only filled in after ExecuteNonQuery has returned. If the procedure
+            ' never assigns it, Value is DBNull rather than a number.
+            Return cmd.Parameters(StringDecode("10ZGueQd7=")).Value
+        Finally
+            conn.Close()
+        End Try
     End Function
 
 #End Region

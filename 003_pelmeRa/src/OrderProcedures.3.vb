@@ -68,7 +68,7 @@ Partial Public Class OrderProcedures
         ' when it executes. The same holds for every TinyInt parameter below.
         command.Parameters.Add(New SqlClient.SqlParameter(spcrypt("dWpzREFNWmkyNDQ5OTcxMDE="), SqlDbType.TinyInt))
         command.Parameters.Add(New SqlClient.SqlParameter(spcrypt("SnFvYkJraUI2OTM0MTU5ODE="), SqlDbType.Int))
-        command.Parameters.Add(New SqlClient.SqlParameter(spcrypt("cU5KbE5zZGw2NTYxMjYzMTc="), SqlDbType.Int))
+        command.Parameters.Add(New SqlClient.SqlParameter(spcrypt("cU5KbE5zZGw2NTYxMjYzMTc="), SqlDbType.Decimal, 28, 15))
         ' Decimal parameters are declared with precision 28 and scale 15, giving 13 digits before
         ' the decimal point and 15 after.
         command.Parameters.Add(New SqlClient.SqlParameter(spcrypt("SW9vWFJMYk0xMDkxNjgwMjU="), SqlDbType.Decimal, 28, 15))
@@ -275,14 +275,17 @@ Partial Public Class OrderProcedures
         ' Verbindung öffnen
         connection.Open()
 
+        Try
+            ' The returned row count is ignored. Any SQL error from the procedure surfaces here as an
+            ' exception to the caller, and no key is returned.
+            command.ExecuteNonQuery()
 
-        ' The returned row count is ignored. Any SQL error from the procedure surfaces here as an
-        ' exception to the caller, and no key is returned.
-        command.ExecuteNonQuery()
-
-        ' The key is read by name after execution. Reading it before ExecuteNonQuery would yield
-        ' no value.
-        Return command.Parameters(spcrypt("RWdCQURERmwzMjg3cmdzcyE=")).Value
+            ' The key is read by name after execution. Reading it before ExecuteNonQuery would yield
+            ' no value.
+            Return command.Parameters(spcrypt("RWdCQURERmwzMjg3cmdzcyE=")).Value
+        Finally
+            connection.Close()
+        End Try
     End Function
 
 

@@ -283,8 +283,11 @@ Partial Public Class OrderProcedures
         ' The connection is opened only after every parameter is in place, so it stays open just
         ' for the single execution.
         Conn.Open()
-        comm.ExecuteNonQuery()
-        Conn.Close()
+        Try
+            comm.ExecuteNonQuery()
+        Finally
+            Conn.Close()
+        End Try
         ' The output value is read after the call has finished. Until then the parameter holds no
         ' order key.
         Return comm.Parameters("@kBestellung").Value

@@ -117,8 +117,11 @@ Partial Public Class OrderProcedures
         dbCommand.Parameters("kPos").Direction = ParameterDirection.Output
 
         dbConnection.Open()
-        dbCommand.ExecuteNonQuery()
-        dbConnection.Close()
+        Try
+            dbCommand.ExecuteNonQuery()
+        Finally
+            dbConnection.Close()
+        End Try
 
         ' Output values are available once ExecuteNonQuery has returned, so reading kPos after
         ' Close still works; the result is DBNull if the procedure leaves kPos unset.
@@ -153,8 +156,11 @@ Partial Public Class OrderProcedures
         dbCommand.Parameters("xml").Direction = ParameterDirection.Input
         dbCommand.Parameters("kPos").Direction = ParameterDirection.Input
         dbConnection.Open()
-        dbCommand.ExecuteNonQuery()
-        dbConnection.Close()
+        Try
+            dbCommand.ExecuteNonQuery()
+        Finally
+            dbConnection.Close()
+        End Try
     End Function
 
 #End Region

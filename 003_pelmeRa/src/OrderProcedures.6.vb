@@ -130,8 +130,11 @@ Partial Public Class OrderProcedures
         da_command.Parameters("kBestellpos").Direction = ParameterDirection.Input
 
         da_connection.Open()
-        da_command.ExecuteNonQuery()
-        da_connection.Close()
+        Try
+            da_command.ExecuteNonQuery()
+        Finally
+            da_connection.Close()
+        End Try
         ' This point is reached only if the procedure ran without raising; any SQL error surfaces
         ' as an exception instead of a different return value.
         Return "OK"
@@ -165,10 +168,13 @@ Partial Public Class OrderProcedures
         da_command.Parameters("kBestellung").Direction = ParameterDirection.Input
         da_connection.Open()
 
-        da_command.ExecuteNonQuery()
-        ' There is no Return, so this function always yields Nothing; failure shows only as an
-        ' exception from Open or ExecuteNonQuery.
-        da_connection.Close()
+        Try
+            da_command.ExecuteNonQuery()
+            ' There is no Return, so this function always yields Nothing; failure shows only as an
+            ' exception from Open or ExecuteNonQuery.
+        Finally
+            da_connection.Close()
+        End Try
 
     End Function
 
@@ -205,8 +211,11 @@ Partial Public Class OrderProcedures
 
         da_connection.Open()
 
-        da_command.ExecuteNonQuery()
-        da_connection.Close()
+        Try
+            da_command.ExecuteNonQuery()
+        Finally
+            da_connection.Close()
+        End Try
         ' Output values are filled in once ExecuteNonQuery has finished, so reading after Close
         ' still works. If the procedure leaves cNummer NULL, the result is DBNull.Value, not
         ' Nothing.
@@ -237,8 +246,11 @@ Partial Public Class OrderProcedures
 
         da_connection.Open()
 
-        da_command.ExecuteNonQuery()
-        da_connection.Close()
+        Try
+            da_command.ExecuteNonQuery()
+        Finally
+            da_connection.Close()
+        End Try
         ' The result is an Object holding either the Integer key or DBNull.Value when the
         ' procedure sets no value; callers must check before converting.
         Return da_command.Parameters("pk").Value

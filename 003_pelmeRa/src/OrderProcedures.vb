@@ -237,13 +237,17 @@ Partial Public Class OrderProcedures
         ' Opening the connection only after the command is fully built keeps it open just for the
         ' call itself. Any failure to connect surfaces here, before anything is executed.
         connection.Open()
-        ' The row count is not used. Only the output parameter carries the result.
-        command.ExecuteNonQuery()
+        Try
+            ' The row count is not used. Only the output parameter carries the result.
+            command.ExecuteNonQuery()
 
-        ' Output parameters are filled only once ExecuteNonQuery has returned, so this read must
-        ' come after it. The result is typed Object: it is DBNull.Value if the procedure leaves
-        ' @kBestellung unset. Callers must convert it before using it as an Integer.
-        Return command.Parameters("@kBestellung").Value
+            ' Output parameters are filled only once ExecuteNonQuery has returned, so this read must
+            ' come after it. The result is typed Object: it is DBNull.Value if the procedure leaves
+            ' @kBestellung unset. Callers must convert it before using it as an Integer.
+            Return command.Parameters("@kBestellung").Value
+        Finally
+            connection.Close()
+        End Try
     End Function
 
 #End Region
