@@ -72,7 +72,7 @@ Partial Public Class OrderWriter
         ' nKomplettAusgeliefert and nPrio.
         sSqlBestellungAnlage.Parameters.Add(New SqlClient.SqlParameter("@nZahlungsziel", SqlDbType.TinyInt))
         sSqlBestellungAnlage.Parameters.Add(New SqlClient.SqlParameter("@kVersandArt", SqlDbType.Int))
-        sSqlBestellungAnlage.Parameters.Add(New SqlClient.SqlParameter("@fVersandBruttoPreis", SqlDbType.Int))
+        sSqlBestellungAnlage.Parameters.Add(New SqlClient.SqlParameter("@fVersandBruttoPreis", SqlDbType.Decimal, 28, 15))
         sSqlBestellungAnlage.Parameters.Add(New SqlClient.SqlParameter("@fRabatt", SqlDbType.Decimal, 28, 15))
         sSqlBestellungAnlage.Parameters.Add(New SqlClient.SqlParameter("@kInetBestellung", SqlDbType.Int))
         sSqlBestellungAnlage.Parameters.Add(New SqlClient.SqlParameter("@cVersandInfo", SqlDbType.VarChar, 255))
@@ -198,8 +198,8 @@ Partial Public Class OrderWriter
         sSqlBestellungAnlage.Parameters("@kSplitBestellung").Value = kSplitBestellung
         sSqlBestellungAnlage.Parameters("@cPUIZahlungsdaten").Value = cPUIZahlungsdaten
         sSqlBestellungAnlage.Parameters("@nPrio").Value = nPrio
-        ' These two parameters are always sent as SQL NULL.
-        sSqlBestellungAnlage.Parameters("@kRueckhalteGrund").Value = DBNull.Value
+        sSqlBestellungAnlage.Parameters("@kRueckhalteGrund").Value = kRueckhalteGrund
+        ' This parameter is always sent as SQL NULL.
         sSqlBestellungAnlage.Parameters("@kSteueridentifikat").Value = DBNull.Value
         ' @kvonBestellung and @kKundenGruppe are sent as 0 on every call. No argument of this
         ' function feeds them.
@@ -285,12 +285,16 @@ Partial Public Class OrderWriter
         ' catches it.
         kbe.Open()
 
-        ' An error raised inside the procedure surfaces here as a SqlException and leaves this
-        ' function. The default command timeout of 30 seconds applies, because CommandTimeout
-        ' is not set.
-        sSqlBestellungAnlage.ExecuteNonQuery()
+        Try
+            ' An error raised inside the procedure surfaces here as a SqlException and leaves this
+            ' function. The default command timeout of 30 seconds applies, because CommandTimeout
+            ' is not set.
+            sSqlBestellungAnlage.ExecuteNonQuery()
 
-        Return sSqlBestellungAnlage.Parameters("@kBestellung").Value
+            Return sSqlBestellungAnlage.Parameters("@kBestellung").Value
+        Finally
+            kbe.Close()
+        End Try
 
     End Function
 

@@ -185,7 +185,7 @@ Partial Public Class OrderWriter
         ' nMigrationsFlag has no matching argument and is fixed to 0 for every order created by
         ' this method.
         komJTL.Parameters("@nMigrationsFlag").Value = 0
-        komJTL.Parameters("@kRueckhalteGrund").Value = 0
+        komJTL.Parameters("@kRueckhalteGrund").Value = kRueckhalteGrund
         komJTL.Parameters("@kFulfillmentLieferant").Value = kFulfillmentLieferant
         komJTL.Parameters("@cKundenauftragsnummer").Value = cKundenauftragsnummer
         ' nCheckTicketAbgeholt has no matching argument and is always sent as 0.
@@ -292,11 +292,14 @@ Partial Public Class OrderWriter
         ' The connection opens only after every parameter is prepared, and the whole order is
         ' created by this single procedure call.
         konJTL.Open()
-        komJTL.ExecuteNonQuery()
-        ' Reads @kBestellung once the procedure has run and returns it as Object, so callers must
-        ' convert it to an Integer key themselves.
-        spBestellungAnlegenAb15 = komJTL.Parameters("@kBestellung").Value
-        konJTL.Close()
+        Try
+            komJTL.ExecuteNonQuery()
+            ' Reads @kBestellung once the procedure has run and returns it as Object, so callers must
+            ' convert it to an Integer key themselves.
+            spBestellungAnlegenAb15 = komJTL.Parameters("@kBestellung").Value
+        Finally
+            konJTL.Close()
+        End Try
 
     End Function
 End Class

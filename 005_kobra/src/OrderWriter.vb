@@ -237,12 +237,16 @@ Partial Public Class OrderWriter
         ' The connection is opened only after every parameter is named and set, so a failing
         ' lookup above never leaves an open connection from this call.
         readerConnection.Open()
-        ' Any rows or result sets the procedure returns are discarded. Only parameter values are
-        ' available afterwards.
-        ausgabe.ExecuteNonQuery()
-        ' The result is whatever Value the key parameter holds after execution, returned boxed as
-        ' Object.
-        Return ausgabe.Parameters("@tbestellung_kbestellung").Value
+        Try
+            ' Any rows or result sets the procedure returns are discarded. Only parameter values are
+            ' available afterwards.
+            ausgabe.ExecuteNonQuery()
+            ' The result is whatever Value the key parameter holds after execution, returned boxed as
+            ' Object.
+            Return ausgabe.Parameters("@tbestellung_kbestellung").Value
+        Finally
+            readerConnection.Close()
+        End Try
     End Function
 
 End Class

@@ -8,7 +8,8 @@ CREATE TABLE tBestellung (
     cBestellNr VARCHAR(40), cTyp CHAR(1), cAnmerkung VARCHAR(4500), dErstellt DATETIME,
     kVersandArt INT, kFirma INT, kSprache INT, cWaehrung VARCHAR(20), cInetBestellnr VARCHAR(50),
     kZahlungsArt INT, kLieferAdresse INT, kRechnungsAdresse INT, cStatus VARCHAR(255),
-    cUserName VARCHAR(255), nStorno TINYINT, cKundenauftragsnummer VARCHAR(255)
+    cUserName VARCHAR(255), nStorno TINYINT, cKundenauftragsnummer VARCHAR(255),
+    fVersandBruttoPreis DECIMAL(28,15), kRueckhalteGrund INT
 );
 
 CREATE TABLE tBestellpos (

@@ -10,6 +10,6 @@
 -- parameters: @nKomplettAusgeliefert, @dBezahlt, @kSplitBestellung, @cPUIZahlungsdaten, @nPrio
 -- parameters: @kRueckhalteGrund, @kSteueridentifikat, @kKundenGruppe, @kvonBestellung, @cJfoid
 -- parameters: @kFulfillmentLieferant, @cKundenauftragsnummer, @hasPriority
-INSERT INTO tBestellung (kRechnung, kBenutzer, kAdresse, kText, kKunde, cBestellNr, cTyp, cAnmerkung, dErstellt, kVersandArt, kFirma, kSprache, cWaehrung, cInetBestellnr, kZahlungsArt, kLieferAdresse, kRechnungsAdresse, cStatus, cUserName, nStorno, cKundenauftragsnummer)
-VALUES (@kRechnung, @kBenutzer, @kAdresse, @kText, @kKunde, @cBestellNr, @cTyp, @cAnmerkung, @dErstellt, @kVersandArt, @kFirma, @kSprache, @cWaehrung, @cInetBestellnr, @kZahlungsArt, @kLieferAdresse, @kRechnungsAdresse, @cStatus, @cUserName, @nStorno, @cKundenauftragsnummer);
+INSERT INTO tBestellung (kRechnung, kBenutzer, kAdresse, kText, kKunde, cBestellNr, cTyp, cAnmerkung, dErstellt, kVersandArt, kFirma, kSprache, cWaehrung, cInetBestellnr, kZahlungsArt, kLieferAdresse, kRechnungsAdresse, cStatus, cUserName, nStorno, cKundenauftragsnummer, fVersandBruttoPreis, kRueckhalteGrund)
+VALUES (@kRechnung, @kBenutzer, @kAdresse, @kText, @kKunde, @cBestellNr, @cTyp, @cAnmerkung, @dErstellt, @kVersandArt, @kFirma, @kSprache, @cWaehrung, @cInetBestellnr, @kZahlungsArt, @kLieferAdresse, @kRechnungsAdresse, @cStatus, @cUserName, @nStorno, @cKundenauftragsnummer, @fVersandBruttoPreis, @kRueckhalteGrund);
 SELECT last_insert_rowid() AS kBestellung;

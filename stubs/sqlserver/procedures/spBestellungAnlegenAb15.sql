@@ -12,6 +12,6 @@
 -- parameters: @kFulfillmentLieferant, @cKundenauftragsnummer, @nCheckTicketAbgeholt, @cKampagne
 -- parameters: @cKampagneParam, @cKampagneName, @cUserAgent, @cReferrer, @nMaxLiefertage
 -- parameters: @cUrsprungslieferland, @nExterneVersandOption, @cSprache
-INSERT INTO tBestellung (kRechnung, kBenutzer, kAdresse, kText, kKunde, cBestellNr, cTyp, cAnmerkung, dErstellt, kVersandArt, kFirma, kSprache, cWaehrung, cInetBestellnr, kZahlungsArt, kLieferAdresse, kRechnungsAdresse, cStatus, cUserName, nStorno, cKundenauftragsnummer)
-VALUES (@kRechnung, @kBenutzer, @kAdresse, @kText, @kKunde, @cBestellNr, @cTyp, @cAnmerkung, @dErstellt, @kVersandArt, @kFirma, @kSprache, @cWaehrung, @cInetBestellnr, @kZahlungsArt, @kLieferAdresse, @kRechnungsAdresse, @cStatus, @cUserName, @nStorno, @cKundenauftragsnummer);
+INSERT INTO tBestellung (kRechnung, kBenutzer, kAdresse, kText, kKunde, cBestellNr, cTyp, cAnmerkung, dErstellt, kVersandArt, kFirma, kSprache, cWaehrung, cInetBestellnr, kZahlungsArt, kLieferAdresse, kRechnungsAdresse, cStatus, cUserName, nStorno, cKundenauftragsnummer, fVersandBruttoPreis, kRueckhalteGrund)
+VALUES (@kRechnung, @kBenutzer, @kAdresse, @kText, @kKunde, @cBestellNr, @cTyp, @cAnmerkung, @dErstellt, @kVersandArt, @kFirma, @kSprache, @cWaehrung, @cInetBestellnr, @kZahlungsArt, @kLieferAdresse, @kRechnungsAdresse, @cStatus, @cUserName, @nStorno, @cKundenauftragsnummer, @fVersandBruttoPreis, @kRueckhalteGrund);
 SELECT last_insert_rowid() AS kBestellung;
