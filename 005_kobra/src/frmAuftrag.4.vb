@@ -81,13 +81,15 @@ Partial Public Class frmAuftrag
                                 txtMail.Text = reader("cMail")
                                 txtLSMail.Text = reader("cMail")
                             End If
-                            ' cLand has no DBNull check. A NULL here raises an exception, and the
-                            ' Catch below handles it with the same message as a failed connection.
-                            Land = reader("cLand")
+                            If IsDBNull(reader("cLand")) = False Then
+                                Land = reader("cLand")
+                            End If
 
                             ' The label shows cName alone here, while the other branch shows first
                             ' name and last name.
-                            lblKundenname.Text = reader("cName")
+                            If IsDBNull(reader("cName")) = False Then
+                                lblKundenname.Text = reader("cName")
+                            End If
                             lblKundennummer.Text = kKundennummer
                         End While
                     Catch ex As Exception
@@ -151,7 +153,9 @@ Partial Public Class frmAuftrag
                                 If IsDBNull(reader("cMail")) = False Then
                                     txtMail.Text = reader("cMail")
                                 End If
-                                Land = reader("cLand")
+                                If IsDBNull(reader("cLand")) = False Then
+                                    Land = reader("cLand")
+                                End If
 
                                 ' The label is built from the text boxes. A NULL name column
                                 ' therefore shows whatever those boxes already held.

@@ -70,7 +70,9 @@ Partial Public Class frmAuftrag
                         txtMail.Text = (reader("cMail"))
                         txtLSMail.Text = (reader("cMail"))
                     End If
-                    Land = (reader("cLand"))
+                    If Not IsDBNull(reader("cLand")) Then
+                        Land = (reader("cLand"))
+                    End If
 
                     lblKundennummer.Text = kKundennummer
                 End While
@@ -173,44 +175,44 @@ Partial Public Class frmAuftrag
                 cnDb.Open()
                 Dim reader As SqlDataReader = cmd.ExecuteReader()
 
-                ' Columns 1 to 7 label chkZub1 to chkZub7, and an empty label hides its box. With
+                ' Columns 1 to 7 label chkZub1 to chkZub7, and an empty or NULL label hides its box. With
                 ' several rows the last row's labels win. A box hidden by any row stays hidden,
                 ' because nothing here sets Visible back to True.
                 While reader.Read()
 
-                    If reader(1) <> "" Then
+                    If Not IsDBNull(reader(1)) AndAlso reader(1) <> "" Then
                         chkZub1.Text = reader(1)
                     Else
                         chkZub1.Visible = False
 
                     End If
 
-                    If reader(2) <> "" Then
+                    If Not IsDBNull(reader(2)) AndAlso reader(2) <> "" Then
                         chkZub2.Text = reader(2)
                     Else
                         chkZub2.Visible = False
                     End If
-                    If reader(3) <> "" Then
+                    If Not IsDBNull(reader(3)) AndAlso reader(3) <> "" Then
                         chkZub3.Text = reader(3)
                     Else
                         chkZub3.Visible = False
                     End If
-                    If reader(4) <> "" Then
+                    If Not IsDBNull(reader(4)) AndAlso reader(4) <> "" Then
                         chkZub4.Text = reader(4)
                     Else
                         chkZub4.Visible = False
                     End If
-                    If reader(5) <> "" Then
+                    If Not IsDBNull(reader(5)) AndAlso reader(5) <> "" Then
                         chkZub5.Text = reader(5)
                     Else
                         chkZub5.Visible = False
                     End If
-                    If reader(6) <> "" Then
+                    If Not IsDBNull(reader(6)) AndAlso reader(6) <> "" Then
                         chkZub6.Text = reader(6)
                     Else
                         chkZub6.Visible = False
                     End If
-                    If reader(7) <> "" Then
+                    If Not IsDBNull(reader(7)) AndAlso reader(7) <> "" Then
                         chkZub7.Text = reader(7)
                     Else
                         chkZub7.Visible = False

@@ -92,6 +92,32 @@ Public Class OrderFormTests
     End Sub
 
     <Fact>
+    Public Sub EmptyColumnsOfCustomerAndAccessoryRowsLoadWithoutAnError()
+        db.Execute("INSERT INTO kunde VALUES (1003, 'Werkstatt Nord', 'Firma', NULL, NULL, 'Hafenstr. 1', '20457', 'Hamburg', NULL, '', '', '')")
+        db.Execute("INSERT INTO adressen (kKundennummer, cFirma, cName, cLand) VALUES (1003, 'Werkstatt Nord Lager', NULL, NULL)")
+        db.Execute("INSERT INTO Kundenkontakt VALUES (503, 1003)")
+        ' Its positions name no address row, so the customer row itself is loaded.
+        db.Execute("INSERT INTO AuftragsID VALUES ('A-1004', 503, 41, '2026-12-12 10:00:00', 'B-1004', 1, 1, '1', '', '', 'Test', NULL, NULL, NULL, NULL, NULL, NULL, NULL, NULL, NULL, NULL, NULL)")
+        db.Execute("INSERT INTO KVA_Positionen_final (AuftragsID, temp, Lieferadresse, Lieferadresse2) VALUES ('B-1004', 'Auftrag', 99, 99)")
+        db.Execute("UPDATE Zusatzleistung SET cZubehoer2 = NULL")
+        Try
+            WithMainWindow(db, Sub(main)
+                                   Dim auftrag = NewOrder(main, "1003")
+                                   Assert.Equal("Werkstatt Nord Lager", auftrag.txtFirma.Text)
+                                   Assert.Equal("1003", auftrag.lblKundennummer.Text)
+                                   Assert.False(auftrag.chkZub2.Visible)
+                                   Assert.Equal("Tasche", auftrag.chkZub3.Text)
+                                   auftrag = OpenOrder(main, "A-1004")
+                                   Assert.Equal("Werkstatt Nord", auftrag.txtFirma.Text)
+                                   Assert.Equal("1003", auftrag.lblKundennummer.Text)
+                               End Sub)
+        Finally
+            db.Execute("UPDATE Zusatzleistung SET cZubehoer2 = 'Akku'")
+        End Try
+        Assert.Empty(Messages)
+    End Sub
+
+    <Fact>
     Public Sub RepairedOrderIsLocked()
         WithMainWindow(db, Sub(main)
                                Dim auftrag = OpenOrder(main, "A-1003")
