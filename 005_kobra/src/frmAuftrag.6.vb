@@ -214,6 +214,8 @@ Partial Public Class frmAuftrag
                     Dim anzZeil3 As Integer = myCmd3.ExecuteNonQuery
                     Dim anzZeil4 As Integer = myCmd4.ExecuteNonQuery
                 Catch ex As Exception
+                    MsgBox("Fehler: " & ex.Message)
+                    Exit Sub
                 End Try
             End Using
 
@@ -256,6 +258,7 @@ Partial Public Class frmAuftrag
             Catch ex As Exception
                 MsgBox(StringLookup.GetString(14910), MsgBoxStyle.OkOnly, Nothing)
                 Console.WriteLine(ex.Message)
+                Exit Sub
             End Try
 
 
@@ -319,6 +322,7 @@ Partial Public Class frmAuftrag
             Catch ex As Exception
                 MsgBox(StringLookup.GetString(15412), MsgBoxStyle.OkOnly, Nothing)
                 Console.WriteLine(ex.Message)
+                Exit Sub
 
             End Try
             Dim versanddatensatzid As String = StringLookup.GetString(15570) & dbid & StringLookup.GetString(15810)
@@ -435,6 +439,8 @@ Partial Public Class frmAuftrag
                     Dim anzZeil1 As Integer = myCmd1.ExecuteNonQuery
 
                 Catch ex As Exception
+                    MsgBox("Fehler: " & ex.Message)
+                    Exit Sub
                 End Try
 
                 'Eintrag auftragkommentar
@@ -447,6 +453,7 @@ Partial Public Class frmAuftrag
                 Try
                     Dim anzZeil2 As Integer = myCmd2.ExecuteNonQuery
                 Catch ex As Exception
+                    MsgBox("Fehler: " & ex.Message)
                 End Try
 
                 'Bestellposition anlegen
@@ -457,6 +464,7 @@ Partial Public Class frmAuftrag
                 Try
                     Dim anzZeil4 As Integer = myCmd4.ExecuteNonQuery
                 Catch ex As Exception
+                    MsgBox("Fehler: " & ex.Message)
                 End Try
 
                 con.Close()

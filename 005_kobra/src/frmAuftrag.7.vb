@@ -30,6 +30,7 @@ Partial Public Class frmAuftrag
                 Catch ex As Exception
                     MsgBox(StringLookup.GetString(7894) & ex.Message)
                     Console.WriteLine(ex.Message)
+                    Exit Sub
                 End Try
 
                 Using sqlC As New SqlConnection(ConnectionString)
@@ -39,7 +40,7 @@ Partial Public Class frmAuftrag
                     Try
                         Dim rowsAffected2 As Integer = cmd2.ExecuteNonQuery()
                     Catch ex As Exception
-
+                        MsgBox("Fehler: " & ex.Message)
                     End Try
 
                     Dim statement As String = StringLookup.GetString(17676) & agentname & StringLookup.GetString(12424) & kAuftragsnummer & StringLookup.GetString(8160)
@@ -47,7 +48,7 @@ Partial Public Class frmAuftrag
                     Try
                         Dim rowsAffected As Integer = sqlCmd.ExecuteNonQuery()
                     Catch ex As Exception
-
+                        MsgBox("Fehler: " & ex.Message)
                     End Try
                     sqlC.Close()
                 End Using

@@ -7,11 +7,9 @@ Partial Public Class frmAuftrag
             Dim bTest As Boolean
             Dim strKVAInfo As String
             ' The prefix is written back into the text box, so both branches and the saved comment
-            ' carry it.
-            If txtKVAInfo.Text <> "" Then txtKVAInfo.Text = "via FMS: " & txtKVAInfo.Text
-            ' If neither box is checked, bTest stays False and strKVAInfo stays Nothing, so the
-            ' rejected-path assignment below can still run and the comment is saved as an empty
-            ' string.
+            ' carry it; a second click does not add it again.
+            If txtKVAInfo.Text <> "" And Not txtKVAInfo.Text.StartsWith("via FMS: ") Then txtKVAInfo.Text = "via FMS: " & txtKVAInfo.Text
+            ' If neither box is checked, nothing is released.
             If KvaOkCheckBox.Checked Then
                 bTest = True
                 strKVAInfo = "Kostenvoranschlag akzeptiert: " & txtKVAInfo.Text
@@ -21,11 +19,13 @@ Partial Public Class frmAuftrag
                     Dim abfrage As String = "UPDATE Auftrag SET kAuftragStatus = 2 WHERE cAuftragsNr = @auftrag;"
                     Dim befehl As New SqlClient.SqlCommand(abfrage, verbindung)
                     befehl.Parameters.AddWithValue("@auftrag", kAuftragsnummer)
-                    ' Errors from the status update are ignored, so the user lookup, assignment
-                    ' and comment steps still run.
+                    ' A failed status update is shown, and the user lookup, assignment and comment
+                    ' steps do not run.
                     Try
                         Dim iRückgabewert As Integer = befehl.ExecuteNonQuery()
                     Catch ex As Exception
+                        MsgBox("Fehler: " & ex.Message)
+                        Exit Sub
                     End Try
                     verbindung.Close()
                 End Using
@@ -41,17 +41,21 @@ Partial Public Class frmAuftrag
                     Try
                         Dim iRückgabewert As Integer = befehl.ExecuteNonQuery()
                     Catch ex As Exception
+                        MsgBox("Fehler: " & ex.Message)
+                        Exit Sub
                     End Try
                     verbindung.Close()
                 End Using
+            Else
+                Exit Sub
             End If
-            ' This reads every row without a filter, and the loop keeps only the values from the
-            ' last row read.
-            Dim abfrage2 As String = "SELECT kbenutzer_repko, kbenutzer_teko FROM JTLWebAPI.dbo.FMS_Auftrag;"
+            ' This reads the users of this order; the loop keeps the values from the last row read.
+            Dim abfrage2 As String = "SELECT kbenutzer_repko, kbenutzer_teko FROM JTLWebAPI.dbo.FMS_Auftrag WHERE cAuftragsNr = @auftrag;"
             Dim rückgabe1 As String
             Dim rückgabe2 As String
             Using verbindung As New SqlClient.SqlConnection(ConnectionString)
                 Dim befehl As New SqlClient.SqlCommand(abfrage2, verbindung)
+                befehl.Parameters.AddWithValue("@auftrag", kAuftragsnummer)
                 Try
                     verbindung.Open()
                     Dim daten As SqlClient.SqlDataReader = befehl.ExecuteReader()
@@ -134,6 +138,7 @@ Partial Public Class frmAuftrag
             Catch ex As Exception
                 MsgBox("Fehler" & vbCrLf & ex.Message)
                 System.Console.WriteLine(ex.Message)
+                Exit Sub
             End Try
             ' The comment insert and the technician update share one connection but catch errors
             ' separately, so a failed insert does not stop the update.

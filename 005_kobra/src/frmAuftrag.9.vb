@@ -38,6 +38,7 @@ Partial Public Class frmAuftrag
             Catch ex As System.Exception
                 MsgBox(StringLookup.GetString(7894), , ex.Message)
                 Console.WriteLine(ex.Message)
+                Exit Sub
             End Try
 
 
@@ -56,6 +57,7 @@ Partial Public Class frmAuftrag
             Catch ex As System.Exception
                 MsgBox(StringLookup.GetString(7894), , ex.Message)
                 Console.WriteLine(ex.Message)
+                Exit Sub
             End Try
 
             Dim tLZA As String = StringLookup.GetString(14734)
@@ -79,6 +81,7 @@ Partial Public Class frmAuftrag
                 Form1.Tracker.Send()
                 MsgBox(StringLookup.GetString(14910), , ex.Message)
                 Console.WriteLine(ex.Message)
+                Exit Sub
             End Try
 
 
@@ -129,6 +132,7 @@ Partial Public Class frmAuftrag
                 Form1.Tracker.Send()
                 MsgBox(StringLookup.GetString(21822))
                 Console.WriteLine(ex.Message)
+                Exit Sub
             End Try
 
 
@@ -178,6 +182,7 @@ Partial Public Class frmAuftrag
                 Form1.Tracker.Send()
                 MsgBox(StringLookup.GetString(22120))
                 Console.WriteLine(ex.Message)
+                Exit Sub
 
             End Try
             Dim cmdPos As String = StringLookup.GetString(22296) & kkauftrag & StringLookup.GetString(8160)

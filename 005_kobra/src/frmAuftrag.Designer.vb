@@ -1739,6 +1739,7 @@ Partial Class frmAuftrag
         Me.lvDateien.HideSelection = false
         Me.lvDateien.LabelEdit = true
         Me.lvDateien.LargeImageList = Me.imgList
+        Me.lvDateien.SmallImageList = Me.imgList
         Me.lvDateien.Location = New System.Drawing.Point(3, 3)
         Me.lvDateien.ContextMenuStrip = Me.MenuDatei
         Me.lvDateien.Name = "lvDateien"

@@ -12,6 +12,8 @@ Public Class OrderReleaseTests
         db.Execute("INSERT INTO AuftragsID VALUES (@p0, 501, 40, '2026-12-12 10:00:00', @p0, 1, 1, '1', '', '', 'Test', NULL, NULL, NULL, NULL, NULL, NULL, NULL, NULL, NULL, NULL, NULL)", nummer)
         db.Execute("INSERT INTO KVA_Positionen_final (AuftragsID, temp, Lieferadresse, Lieferadresse2) VALUES (@p0, 'Auftrag', 2, 2)", nummer)
         db.Execute("INSERT INTO Auftrag (cAuftragsNr, kAuftragStatus, cTechniker) VALUES (@p0, 1, '')", nummer)
+        ' Its users, and after them those of another order.
+        db.Execute("INSERT INTO JTLWebAPI.dbo.FMS_Auftrag (cAuftragsNr, kbenutzer_teko, kbenutzer_repko) VALUES (@p0, 'Anna Berg', 'Jonas Keller'), ('A-2999', 'Mia Schulz', 'Mia Schulz')", nummer)
         Dim auftrag = OpenOrder(main, nummer)
         ' Entering the estimate tab loads its parts, which stops at a hidden string (K18).
         Assert.Throws(Of NotSupportedException)(Sub() auftrag.tcAuftrag.SelectedTab = auftrag.TabKva)
