@@ -167,7 +167,8 @@ Public Class SqlContext
         If d.Contains("DEC") OrElse d.Contains("NUM") OrElse d.Contains("MONEY") Then Return New TdsType(TdsType.MoneyN, 8)
         If d.Contains("REAL") OrElse d.Contains("FLOA") OrElse d.Contains("DOUB") Then Return New TdsType(TdsType.FloatN, 8)
         If d.Contains("CHAR") OrElse d.Contains("TEXT") OrElse d.Contains("CLOB") OrElse d.Contains("XML") Then Return New TdsType(TdsType.NVarChar, TdsType.Max)
-        If d.Contains("BLOB") OrElse d.Contains("BINARY") Then Return New TdsType(TdsType.VarBinary, TdsType.Max)
+        ' SQLite names a computed column whose first value is NULL "BLOB"; its other values decide.
+        If (d.Contains("BLOB") OrElse d.Contains("BINARY")) AndAlso present.All(Function(v) TypeOf v Is Byte()) Then Return New TdsType(TdsType.VarBinary, TdsType.Max)
         Dim first = present.FirstOrDefault()
         If TypeOf first Is Long Then Return New TdsType(TdsType.IntN, If(wide, 8, 4))
         If TypeOf first Is Double Then Return New TdsType(TdsType.FloatN, 8)
