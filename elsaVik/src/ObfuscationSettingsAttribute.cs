@@ -13,38 +13,30 @@ namespace elsaVik {
         /// </summary>
         bool stripAfterObfuscation = true;
 
-        [System.Runtime.CompilerServices.SpecialName]
         public bool GetStripAfterObfuscation() => stripAfterObfuscation;
 
-        [System.Runtime.CompilerServices.SpecialName]
-        public void SetStripAfterObfuscation(bool s) => stripAfterObfuscation = s;
+        public void SetStripAfterObfuscation(bool value) => stripAfterObfuscation = value;
 
         bool exclude = true;
 
-        [System.Runtime.CompilerServices.SpecialName]
         public bool GetExclude() => exclude;
 
-        [System.Runtime.CompilerServices.SpecialName]
-        public void SetExclude(bool s) => exclude = s;
+        public void SetExclude(bool value) => exclude = value;
 
         /// <summary>
         /// Starts empty rather than null. SetFeature stores whatever it is given, null included.
         /// </summary>
         string feature = "";
 
-        [System.Runtime.CompilerServices.SpecialName]
         public string GetFeature() => feature;
 
-        [System.Runtime.CompilerServices.SpecialName]
-        public void SetFeature(string s) => feature = s;
+        public void SetFeature(string value) => feature = value;
 
         bool applyToMembers = true;
 
-        [System.Runtime.CompilerServices.SpecialName]
         public bool GetApplyToMembers() => applyToMembers;
 
-        [System.Runtime.CompilerServices.SpecialName]
-        public void SetApplyToMembers(bool s) => applyToMembers = s;
+        public void SetApplyToMembers(bool value) => applyToMembers = value;
 
     }
 }
