@@ -1,10 +1,5 @@
-Imports System.Xml
 Imports System.Data.SqlClient
 Imports System.Data
-Imports System.Xml.XPath
-Imports System.Security
-Imports System.Text
-Imports System.Security.Cryptography
 Partial Public Class OrderProcedures
 
 #Region "Public Shared Functions"

@@ -346,7 +346,6 @@ Partial Public Class OrderProcedures
             ' all throw inside the Try, so the function ends with 0 instead of an exception.
             Using sqlConnection As New SqlConnection(dbString)
                 Dim command As SqlCommand
-                Dim param As SqlParameter
 
                 command = sqlConnection.CreateCommand
                 command.CommandType = CommandType.StoredProcedure
@@ -355,7 +354,7 @@ Partial Public Class OrderProcedures
 
                 ' AddWithValue with a DataTable produces a Structured parameter. No TypeName
                 ' is set, and that is accepted for a stored procedure call.
-                param = command.Parameters.AddWithValue("@adresse", dt)
+                command.Parameters.AddWithValue("@adresse", dt)
 
                 ' This parameter receives the procedure's RETURN status. If the procedure has
                 ' no explicit RETURN, SQL Server yields 0, which here is the same as failure.
