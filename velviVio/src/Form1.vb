@@ -3,8 +3,8 @@ Public Class Form1
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         ' Using is needed because closing a dialog shown with ShowDialog hides it without
         ' disposing it.
-        Using Form As New Form1()
-            Form.ShowDialog()
+        Using dialog As New Form1()
+            dialog.ShowDialog()
         End Using
     End Sub
 End Class
