@@ -1,16 +1,10 @@
 Imports System.Data.SqlClient
-Imports pelmeRa.MSSQL
-Imports ExceptionBase
 Imports System.Text.RegularExpressions
 Imports JTLwawiExtern
-Imports System.Data.OleDb
 Imports pelmeRa
 Imports StringResources
 
 
-Imports System.Text
-Imports pelmeRa.JTL
-Imports System.Security.Cryptography
 Partial Public Class frmAuftrag
     Inherits Form
 

@@ -1,8 +1,5 @@
 Imports System.Data.SqlClient
-Imports JTLwawiExtern
-Imports System.Net.Mail
 
-Imports AutoUpdaterDotNET
 
 Partial Public Class frmAuftrag
     Inherits System.Windows.Forms.Form

@@ -1,7 +1,4 @@
 Imports PrintableListView
-Imports hnKunden
-Imports System.Math
-Imports hnAPI
 
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _

@@ -8,6 +8,6 @@ dotnet build Projects.slnx -nologo -v q
 data=$(mktemp -d)
 mkdir -p /tmp/kobra-dateien /tmp/kobra-mail
 dotnet stubs/sqlserver/bin/Debug/net10.0/sqlserver.dll --port 14330 --data "$data" --parent $$ \
-  --load kobra stubs/sqlserver/erp.sql --load kobra 005_kobra/sql/schema.sql --load kobra 005_kobra/sql/beispieldaten.sql &
+  --load kobra stubs/sqlserver/erp.sql --load kobra kobra/sql/schema.sql --load kobra kobra/sql/beispieldaten.sql &
 until (echo > /dev/tcp/127.0.0.1/14330) 2>/dev/null; do sleep 0.2; done
-MONO_IOMAP=all mono 005_kobra/src/bin/Debug/net48/kobra.exe
+MONO_IOMAP=all mono kobra/src/bin/Debug/net48/kobra.exe

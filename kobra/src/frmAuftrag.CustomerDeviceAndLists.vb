@@ -292,7 +292,7 @@ Partial Public Class frmAuftrag
     ''' After a Yes, the shared Form1 variables and this form's public fields are all reset before
     ''' the form closes and the search form takes its place.
     ''' </summary>
-    Private Sub OnNewOrderClick(sender As Object, e As EventArgs) Handles cmdAbbruch.Click
+    Private Sub CancelOrderClick(sender As Object, e As EventArgs) Handles cmdAbbruch.Click
         Dim result As DialogResult = MessageBox.Show("Wirklich abbrechen?", "Ausgabe abbrechen", MessageBoxButtons.YesNo)
         If result = DialogResult.Yes Then
             Form1._main.ResetVariablenForm1()
@@ -317,7 +317,7 @@ Partial Public Class frmAuftrag
             Dim cmd As New SqlCommand(sqlAuftragsart, cnDb)
             ' Appending "" turns a missing selection (Nothing) into an empty string, so the
             ' parameter always carries a string.
-            cmd.Parameters.AddWithValue("@cName", CStr(cmbAuftragsart.SelectedItem & ""))
+            cmd.Parameters.AddWithValue("@cName", cmbAuftragsart.SelectedItem & "")
             Try
                 cnDb.Open()
                 Dim reader As SqlDataReader = cmd.ExecuteReader()
@@ -337,7 +337,7 @@ Partial Public Class frmAuftrag
         End Using
     End Sub
 
-    Private Sub OnOpenOrderClick(sender As Object, e As EventArgs) Handles cmdDrucken.Click
+    Private Sub PrintOrderClick(sender As Object, e As EventArgs) Handles cmdDrucken.Click
         ' The print form receives kkauftrag as it stands, which is an empty string after a cancel
         ' has reset it.
         My.Forms.Auftragsausgabe.kAuftrag = kkauftrag

@@ -12,7 +12,7 @@ Public Class KobraDatabase
     Public ReadOnly Dateiablage As String = Path.Combine(Path.GetTempPath(), "kobra.Tests.dateien-" & Guid.NewGuid().ToString("N"))
 
     Public Sub New()
-        MyBase.New({"erp", "005_kobra/sql/schema.sql", "erp", "005_kobra/sql/beispieldaten.sql"})
+        MyBase.New({"erp", "kobra/sql/schema.sql", "erp", "kobra/sql/beispieldaten.sql"})
         Directory.CreateDirectory(Dateiablage)
         Execute("UPDATE Pfad SET ServerPfad = @p0 WHERE id = 1", Dateiablage)
     End Sub

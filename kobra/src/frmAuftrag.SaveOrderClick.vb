@@ -1,5 +1,4 @@
 Imports pelmeRa
-Imports System.Data.Sql
 Imports System.Data.SqlClient
 Imports JTLwawiExtern
 Imports StringResources
@@ -8,7 +7,7 @@ Partial Public Class frmAuftrag
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub CreateOrderClick(sender As Object, e As EventArgs) Handles cmdSpeichern.Click
+    Private Sub SaveOrderClick(sender As Object, e As EventArgs) Handles cmdSpeichern.Click
         'Neuer Auftrag wird gespeichert
         'ohne Auftragsnummer
         'mit Auftragsnummer
@@ -81,26 +80,26 @@ Partial Public Class frmAuftrag
                 Dim sql1 As String
                 sql1 = StringLookup.GetString(11862) + Form1.fGeraet + StringLookup.GetString(11944) + txtZubehoer.Text + StringLookup.GetString(11978) + txtReklamation.Text + StringLookup.GetString(12008) + txtZustand.Text + StringLookup.GetString(12034) + txtFehler.Text + StringLookup.GetString(12064) + txtIntern.Text + StringLookup.GetString(12094) + zub1 + StringLookup.GetString(12130) + zub2 + StringLookup.GetString(12166) + zub3 + StringLookup.GetString(12202) + zub4 + StringLookup.GetString(12238) + zub5 + StringLookup.GetString(12274) + zub6 + StringLookup.GetString(12310) + zub7 + StringLookup.GetString(12346) + txtEingangDurch.Text + StringLookup.GetString(12386) + txtPaketcode.Text + StringLookup.GetString(12424) + kAuftragsnummer + StringLookup.GetString(8160)
                 Dim myCmd1 As New SqlCommand(sql1, con)
-                Dim anzZeil1 As Integer = myCmd1.ExecuteNonQuery
+                myCmd1.ExecuteNonQuery()
 
 
                 'Eintrag tauftrageinstellungen
                 Dim sql2 As String
                 sql2 = StringLookup.GetString(12474) + txtFirma.Text + StringLookup.GetString(12564) + txtVorname.Text + StringLookup.GetString(12598) + txtName.Text + StringLookup.GetString(12626) + txtStrasse.Text + StringLookup.GetString(12660) + txtPLZ.Text + StringLookup.GetString(12686) + txtTelefon.Text + StringLookup.GetString(12712) + txtMobil.Text + StringLookup.GetString(12742) + txtMail.Text + StringLookup.GetString(12770) + kLieferadresse + StringLookup.GetString(8160)
                 Dim myCmd2 As New SqlCommand(sql2, con)
-                Dim anzZeil2 As Integer = myCmd2.ExecuteNonQuery
+                myCmd2.ExecuteNonQuery()
 
                 'Eintrag tauftrageinstellungenLieferadresse
                 Dim sql2a As String
                 sql2a = StringLookup.GetString(12832) + txtLSFirma.Text + StringLookup.GetString(12564) + txtLSVorname.Text + StringLookup.GetString(12598) + txtLSName.Text + StringLookup.GetString(12626) + txtLSStrasse.Text + StringLookup.GetString(12660) + txtLSPLZ.Text + StringLookup.GetString(12686) + txtLSTelefon.Text + StringLookup.GetString(12712) + txtLSMobil.Text + StringLookup.GetString(12742) + txtLSMail.Text + StringLookup.GetString(12916) + kLieferadresse2 + StringLookup.GetString(8160)
                 Dim myCmd2a As New SqlCommand(sql2a, con)
-                Dim anzZeil2a As Integer = myCmd2a.ExecuteNonQuery
+                myCmd2a.ExecuteNonQuery()
 
                 'Eintrag tAuftragEinstellungen2
                 Dim sql3 As String
                 sql3 = StringLookup.GetString(12972) + txtAnmerkung.Text + StringLookup.GetString(13058) + txtRefNr.Text + StringLookup.GetString(13104) + kkauftrag + StringLookup.GetString(8160)
                 Dim myCmd3 As New SqlCommand(sql3, con)
-                Dim anzZeil3 As Integer = myCmd3.ExecuteNonQuery
+                myCmd3.ExecuteNonQuery()
 
                 con.Close()
             End Using
@@ -209,10 +208,10 @@ Partial Public Class frmAuftrag
                 Dim myCmd3 As New SqlCommand(sql3, con)
                 Dim myCmd4 As New SqlCommand(sql4, con)
                 Try
-                    Dim anzZeil1 As Integer = myCmd1.ExecuteNonQuery
-                    Dim anzZeil2 As Integer = myCmd2.ExecuteNonQuery
-                    Dim anzZeil3 As Integer = myCmd3.ExecuteNonQuery
-                    Dim anzZeil4 As Integer = myCmd4.ExecuteNonQuery
+                    myCmd1.ExecuteNonQuery()
+                    myCmd2.ExecuteNonQuery()
+                    myCmd3.ExecuteNonQuery()
+                    myCmd4.ExecuteNonQuery()
                 Catch ex As Exception
                     MsgBox("Fehler: " & ex.Message)
                     Exit Sub
@@ -436,7 +435,7 @@ Partial Public Class frmAuftrag
                 sql1 = StringLookup.GetString(16488) + xauftragnummer + StringLookup.GetString(13912) + belegnummer + StringLookup.GetString(13912) + Date.Now.ToString(StringLookup.GetString(16382)) + StringLookup.GetString(13912) + status + StringLookup.GetString(13912) + Form1.fGeraet + StringLookup.GetString(13912) + statusreparatur + StringLookup.GetString(13912) + kKunde + StringLookup.GetString(13912) + txtZubehoer.Text + StringLookup.GetString(13912) + txtReklamation.Text + StringLookup.GetString(13912) + txtZustand.Text + StringLookup.GetString(13912) + txtFehler.Text + StringLookup.GetString(13912) + txtIntern.Text + StringLookup.GetString(13912) + zub1 + StringLookup.GetString(13912) + zub2 + StringLookup.GetString(13924) + zub3 + StringLookup.GetString(13924) + zub4 + StringLookup.GetString(13924) + zub5 + StringLookup.GetString(13924) + zub6 + StringLookup.GetString(13924) + zub7 + StringLookup.GetString(13912) + txtEingangDurch.Text + StringLookup.GetString(13912) + txtPaketcode.Text + StringLookup.GetString(14018)
                 Dim myCmd1 As New SqlCommand(sql1, con)
                 Try
-                    Dim anzZeil1 As Integer = myCmd1.ExecuteNonQuery
+                    myCmd1.ExecuteNonQuery()
 
                 Catch ex As Exception
                     MsgBox("Fehler: " & ex.Message)
@@ -451,7 +450,7 @@ Partial Public Class frmAuftrag
 
                 Dim myCmd2 As New SqlCommand(sql2, con)
                 Try
-                    Dim anzZeil2 As Integer = myCmd2.ExecuteNonQuery
+                    myCmd2.ExecuteNonQuery()
                 Catch ex As Exception
                     MsgBox("Fehler: " & ex.Message)
                 End Try
@@ -462,7 +461,7 @@ Partial Public Class frmAuftrag
                 Dim sql4 As String = StringLookup.GetString(17282) + neueRGnr + StringLookup.GetString(8160)
                 Dim myCmd4 As New SqlCommand(sql4, con)
                 Try
-                    Dim anzZeil4 As Integer = myCmd4.ExecuteNonQuery
+                    myCmd4.ExecuteNonQuery()
                 Catch ex As Exception
                     MsgBox("Fehler: " & ex.Message)
                 End Try

@@ -4,14 +4,14 @@ Partial Public Class frmAuftrag
 
     Private Sub cmdFreigabe_Click(sender As Object, e As EventArgs) Handles cmdFreigabe.Click
         If netzwerk.hatNetzwerkverbindung Then
-            Dim bTest As Boolean
+            Dim bAkzeptiert As Boolean
             Dim strKVAInfo As String
             ' The prefix is written back into the text box, so both branches and the saved comment
             ' carry it; a second click does not add it again.
             If txtKVAInfo.Text <> "" And Not txtKVAInfo.Text.StartsWith("via FMS: ") Then txtKVAInfo.Text = "via FMS: " & txtKVAInfo.Text
             ' If neither box is checked, nothing is released.
             If KvaOkCheckBox.Checked Then
-                bTest = True
+                bAkzeptiert = True
                 strKVAInfo = "Kostenvoranschlag akzeptiert: " & txtKVAInfo.Text
                 'JTL-Wawi: Auftrag akzeptiert
                 Using verbindung As New SqlClient.SqlConnection(ConnectionString)
@@ -22,7 +22,7 @@ Partial Public Class frmAuftrag
                     ' A failed status update is shown, and the user lookup, assignment and comment
                     ' steps do not run.
                     Try
-                        Dim iRückgabewert As Integer = befehl.ExecuteNonQuery()
+                        befehl.ExecuteNonQuery()
                     Catch ex As Exception
                         MsgBox("Fehler: " & ex.Message)
                         Exit Sub
@@ -31,7 +31,7 @@ Partial Public Class frmAuftrag
                 End Using
             ElseIf KvaNotOkCheckBox.Checked Then
                 'JTL-Wawi: Auftrag abgelehnt
-                bTest = False
+                bAkzeptiert = False
                 strKVAInfo = "Kostenvoranschlag abgelehnt: " & txtKVAInfo.Text
                 Using verbindung As New SqlClient.SqlConnection(ConnectionString)
                     verbindung.Open()
@@ -39,7 +39,7 @@ Partial Public Class frmAuftrag
                     Dim befehl As New SqlClient.SqlCommand(abfrage, verbindung)
                     befehl.Parameters.AddWithValue("@auftrag", kAuftragsnummer)
                     Try
-                        Dim iRückgabewert As Integer = befehl.ExecuteNonQuery()
+                        befehl.ExecuteNonQuery()
                     Catch ex As Exception
                         MsgBox("Fehler: " & ex.Message)
                         Exit Sub
@@ -51,8 +51,8 @@ Partial Public Class frmAuftrag
             End If
             ' This reads the users of this order; the loop keeps the values from the last row read.
             Dim abfrage2 As String = "SELECT kbenutzer_repko, kbenutzer_teko FROM JTLWebAPI.dbo.FMS_Auftrag WHERE cAuftragsNr = @auftrag;"
-            Dim rückgabe1 As String
-            Dim rückgabe2 As String
+            Dim benutzerRepko As String
+            Dim benutzerTeko As String
             Using verbindung As New SqlClient.SqlConnection(ConnectionString)
                 Dim befehl As New SqlClient.SqlCommand(abfrage2, verbindung)
                 befehl.Parameters.AddWithValue("@auftrag", kAuftragsnummer)
@@ -61,8 +61,8 @@ Partial Public Class frmAuftrag
                     Dim daten As SqlClient.SqlDataReader = befehl.ExecuteReader()
                     If daten.HasRows Then
                         While daten.Read()
-                            rückgabe1 = daten(0)
-                            rückgabe2 = daten(1)
+                            benutzerRepko = daten(0)
+                            benutzerTeko = daten(1)
                         End While
                     End If
                 Catch ex As Exception
@@ -72,17 +72,17 @@ Partial Public Class frmAuftrag
             End Using
             ' An unassigned String is Nothing, and Nothing <> "" is False in VB, so no assignment
             ' is offered when the lookup failed or returned no rows.
-            If rückgabe1 <> "" And bTest = True Then
+            If benutzerRepko <> "" And bAkzeptiert = True Then
                 ' On acceptance, the assignment is confirmed before the order is saved and the
                 ' repair tab is shown.
-                Call ConfirmAssignment(rückgabe1, cmbKVAMitarbeiter.SelectedItem)
+                Call ConfirmAssignment(benutzerRepko, cmbKVAMitarbeiter.SelectedItem)
                 Call SaveOrder()
                 tcAuftrag.TabPages.Add(tpReparatur)
             End If
             ' On rejection, only the assignment prompt runs; the order is not saved and no tab is
             ' added.
-            If rückgabe2 <> "" And bTest = False Then
-                Call ConfirmAssignment(rückgabe2, cmbKVAMitarbeiter.SelectedItem)
+            If benutzerTeko <> "" And bAkzeptiert = False Then
+                Call ConfirmAssignment(benutzerTeko, cmbKVAMitarbeiter.SelectedItem)
             End If
             Using verbindung As New SqlClient.SqlConnection(ConnectionString)
                 verbindung.Open()
@@ -98,7 +98,7 @@ Partial Public Class frmAuftrag
                 befehl.Parameters.AddWithValue("@benutzer", If(CStr(cmbKVAMitarbeiter.SelectedItem), ""))
                 befehl.Parameters.AddWithValue("@kommentar", If(strKVAInfo, ""))
                 Try
-                    Dim iRückgabewert As Integer = befehl.ExecuteNonQuery()
+                    befehl.ExecuteNonQuery()
                 Catch ex As Exception
                     Form1.Tracker.GatherInformation(ex)
                     Form1.Tracker.Exception.CustomData = System.Text.Encoding.UTF8.GetBytes("frmAuftrag.vb - KVAAuth")
@@ -153,7 +153,7 @@ Partial Public Class frmAuftrag
                 befehl2.Parameters.AddWithValue("@benutzer", If(quelle, ""))
                 befehl2.Parameters.AddWithValue("@betroffener", If(betroffener, ""))
                 Try
-                    Dim iRückgabewert2 As Integer = befehl2.ExecuteNonQuery()
+                    befehl2.ExecuteNonQuery()
                 Catch ex As Exception
                     Form1.Tracker.GatherInformation(ex)
                     Form1.Tracker.Exception.CustomData = System.Text.Encoding.UTF8.GetBytes("frmAuftrag.vb - KVAAuth")
@@ -165,7 +165,7 @@ Partial Public Class frmAuftrag
                 befehl3.Parameters.AddWithValue("@login", If(repLogin, ""))
                 befehl3.Parameters.AddWithValue("@auftrag", kAuftragsnummer)
                 Try
-                    Dim iRückgabewert3 As Integer = befehl3.ExecuteNonQuery()
+                    befehl3.ExecuteNonQuery()
                 Catch ex As Exception
                     Form1.Tracker.GatherInformation(ex)
                     Form1.Tracker.Exception.CustomData = System.Text.Encoding.UTF8.GetBytes("frmAuftrag.vb - KVAAuth")

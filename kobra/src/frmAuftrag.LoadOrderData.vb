@@ -12,15 +12,15 @@ Partial Public Class frmAuftrag
     ''' </summary>
     Private Sub LoadOrderData()
         lblAuftragsnummer.Text = kAuftragsnummer
-        Dim kPositionen As String
+        Dim sPositionen As String
         Dim sBestellnummer As String
         ' Single quotes are doubled so that the value stays inside the SQL literal; for example
         ' A'12 becomes A''12.
         Dim sAktuell As String = "select * from [dbo].[AuftragsID] WHERE AuftragsID = '" & Replace(kAuftragsnummer, "'", "''") & "'"
         Dim Reparaturstatus As String
         Dim sRep As String
-        Dim sSq As String
-        Dim sPos As String
+        Dim sKontakt As String
+        Dim sAblage As String
 
 
         Try
@@ -31,7 +31,7 @@ Partial Public Class frmAuftrag
                 reader = comm.ExecuteReader()
 
                 ' If more than one row matches, the values of the last row win. If no row matches,
-                ' the fields and the checkboxes keep their previous state and kPositionen stays
+                ' the fields and the checkboxes keep their previous state and sPositionen stays
                 ' unset.
                 Do While reader.Read()
                     ' These columns and Zubehoer, Zustand and Fehler are read without a DBNull
@@ -45,7 +45,7 @@ Partial Public Class frmAuftrag
                     Form1.fGeraet = reader("Geraet")
                     ' ReparaturArt decides which table the positions come from and which tab stays
                     ' visible. "0" and "2" read EBR_Auftrag_Positionen, and "1" and "3" to "6"
-                    ' read KVA_Positionen_final. Any other value leaves kPositionen unset and the
+                    ' read KVA_Positionen_final. Any other value leaves sPositionen unset and the
                     ' checkboxes editable.
                     If reader("ReparaturArt") = "0" Then
                         chkReparatur.Checked = True
@@ -57,7 +57,7 @@ Partial Public Class frmAuftrag
                         tcAuftrag.TabPages.Remove(TabKva)
                         ' Positions are keyed by the order's Bestellnummer, not by
                         ' kAuftragsnummer, and only rows with temp = 'Auftrag' count.
-                        kPositionen = "SELECT EBR_Auftrag_Positionen.PositionsID, RefNr, Anmerkung, Lieferadresse, Lieferadresse2 FROM [dbo].[EBR_Auftrag_Positionen]
+                        sPositionen = "SELECT EBR_Auftrag_Positionen.PositionsID, RefNr, Anmerkung, Lieferadresse, Lieferadresse2 FROM [dbo].[EBR_Auftrag_Positionen]
 WHERE temp = 'Auftrag' AND AuftragsID = '" & Replace(sBestellnummer, "'", "''") & "'"
                     ElseIf reader("ReparaturArt") = "1" Then
                         chkReparatur.Checked = False
@@ -65,7 +65,7 @@ WHERE temp = 'Auftrag' AND AuftragsID = '" & Replace(sBestellnummer, "'", "''") 
                         chkReparatur.Enabled = False
                         KvaCheckBox.Enabled = False
                         tcAuftrag.TabPages.Remove(tpReparatur)
-                        kPositionen = "SELECT KVA_Positionen_final.PositionsID, RefNr, Anmerkung, Lieferadresse, Lieferadresse2 FROM [dbo].[KVA_Positionen_final]
+                        sPositionen = "SELECT KVA_Positionen_final.PositionsID, RefNr, Anmerkung, Lieferadresse, Lieferadresse2 FROM [dbo].[KVA_Positionen_final]
 WHERE temp = 'Auftrag' AND AuftragsID = '" & Replace(sBestellnummer, "'", "''") & "'"
                     ElseIf reader("ReparaturArt") = "2" Then
                         chkReparatur.Checked = False
@@ -87,10 +87,10 @@ WHERE temp = 'Auftrag' AND AuftragsID = '" & Replace(sBestellnummer, "'", "''") 
                         lvErsatzteileKVA.Enabled = False
                         lvPositionen.Enabled = False
                         cmbKVAMitarbeiter.Enabled = False
-                        kPositionen = "SELECT EBR_Auftrag_Positionen.PositionsID, RefNr, Anmerkung, Lieferadresse, Lieferadresse2 FROM [dbo].[EBR_Auftrag_Positionen]
+                        sPositionen = "SELECT EBR_Auftrag_Positionen.PositionsID, RefNr, Anmerkung, Lieferadresse, Lieferadresse2 FROM [dbo].[EBR_Auftrag_Positionen]
 WHERE temp = 'Auftrag' AND AuftragsID = '" & Replace(sBestellnummer, "'", "''") & "'"
                     ElseIf reader("ReparaturArt") = "3" Then
-                        kPositionen = "SELECT KVA_Positionen_final.PositionsID, RefNr, Anmerkung, Lieferadresse, Lieferadresse2 FROM [dbo].[KVA_Positionen_final]
+                        sPositionen = "SELECT KVA_Positionen_final.PositionsID, RefNr, Anmerkung, Lieferadresse, Lieferadresse2 FROM [dbo].[KVA_Positionen_final]
 WHERE temp = 'Auftrag' AND AuftragsID = '" & Replace(sBestellnummer, "'", "''") & "'"
                         chkReparatur.Checked = False
                         KvaCheckBox.Checked = True
@@ -111,7 +111,7 @@ WHERE temp = 'Auftrag' AND AuftragsID = '" & Replace(sBestellnummer, "'", "''") 
                         lvPositionen.Enabled = False
                         cmbKVAMitarbeiter.Enabled = False
                     ElseIf reader("ReparaturArt") = "4" Then
-                        kPositionen = "SELECT KVA_Positionen_final.PositionsID, RefNr, Anmerkung, Lieferadresse, Lieferadresse2 FROM [dbo].[KVA_Positionen_final]
+                        sPositionen = "SELECT KVA_Positionen_final.PositionsID, RefNr, Anmerkung, Lieferadresse, Lieferadresse2 FROM [dbo].[KVA_Positionen_final]
 WHERE temp = 'Auftrag' AND AuftragsID = '" & Replace(sBestellnummer, "'", "''") & "'"
                         chkReparatur.Checked = False
                         KvaCheckBox.Checked = True
@@ -132,7 +132,7 @@ WHERE temp = 'Auftrag' AND AuftragsID = '" & Replace(sBestellnummer, "'", "''") 
                         lvPositionen.Enabled = False
                         cmbKVAMitarbeiter.Enabled = False
                     ElseIf reader("ReparaturArt") = "5" Then
-                        kPositionen = "SELECT KVA_Positionen_final.PositionsID, RefNr, Anmerkung, Lieferadresse, Lieferadresse2 FROM [dbo].[KVA_Positionen_final]
+                        sPositionen = "SELECT KVA_Positionen_final.PositionsID, RefNr, Anmerkung, Lieferadresse, Lieferadresse2 FROM [dbo].[KVA_Positionen_final]
 WHERE temp = 'Auftrag' AND AuftragsID = '" & Replace(sBestellnummer, "'", "''") & "'"
                         chkReparatur.Checked = False
                         KvaCheckBox.Checked = True
@@ -153,7 +153,7 @@ WHERE temp = 'Auftrag' AND AuftragsID = '" & Replace(sBestellnummer, "'", "''") 
                         lvPositionen.Enabled = False
                         cmbKVAMitarbeiter.Enabled = False
                     ElseIf reader("ReparaturArt") = "6" Then
-                        kPositionen = "SELECT KVA_Positionen_final.PositionsID, RefNr, Anmerkung, Lieferadresse, Lieferadresse2 FROM [dbo].[KVA_Positionen_final]
+                        sPositionen = "SELECT KVA_Positionen_final.PositionsID, RefNr, Anmerkung, Lieferadresse, Lieferadresse2 FROM [dbo].[KVA_Positionen_final]
 WHERE temp = 'Auftrag' AND AuftragsID = '" & Replace(sBestellnummer, "'", "''") & "'"
                         chkReparatur.Checked = False
                         KvaCheckBox.Checked = True
@@ -257,7 +257,6 @@ WHERE temp = 'Auftrag' AND AuftragsID = '" & Replace(sBestellnummer, "'", "''") 
                 reader = comm.ExecuteReader()
 
                 Do While reader.Read()
-                    Dim iID As String = reader("id")
                     Dim sname As String = reader("Status")
                     Reparaturstatus = reader("ArtErsatzteil")
                     Dim sFarbe As String = reader("Farbe")
@@ -357,10 +356,10 @@ WHERE temp = 'Auftrag' AND AuftragsID = '" & Replace(sBestellnummer, "'", "''") 
         ' Form1.fGeraet was set from the order row before this call.
         Call LoadDeviceDetails()
         ' kKunde comes from the order row. If several contact rows match, the last Kundennr wins.
-        sSq = "Select * from [dbo].[Kundenkontakt] WHERE Nummer = '" & Replace(kKunde, "'", "''") & "'"
+        sKontakt = "Select * from [dbo].[Kundenkontakt] WHERE Nummer = '" & Replace(kKunde, "'", "''") & "'"
         Try
             Using con As New SqlConnection(ConnectionString)
-                Dim comm As New SqlCommand(sSq, con)
+                Dim comm As New SqlCommand(sKontakt, con)
                 con.Open()
                 Dim reader As SqlDataReader
                 reader = comm.ExecuteReader()
@@ -378,11 +377,11 @@ WHERE temp = 'Auftrag' AND AuftragsID = '" & Replace(sBestellnummer, "'", "''") 
             Console.WriteLine(ex.Message)
         End Try
 
-        ' If kPositionen was never set, ExecuteReader throws because CommandText is empty. The
+        ' If sPositionen was never set, ExecuteReader throws because CommandText is empty. The
         ' Catch shows the message, and cmdDrucken stays visible in that case.
         Try
             Using con As New SqlConnection(ConnectionString)
-                Dim comm As New SqlCommand(kPositionen, con)
+                Dim comm As New SqlCommand(sPositionen, con)
                 con.Open()
                 Dim reader As SqlDataReader
                 reader = comm.ExecuteReader()
@@ -426,28 +425,28 @@ WHERE temp = 'Auftrag' AND AuftragsID = '" & Replace(sBestellnummer, "'", "''") 
 
         ' The folder root is looked up per machine and user first, with the IP column matched
         ' against the machine name. The shared ServerPfad with id 1 is the fallback.
-        sPos = pelmeRa.Basis.dbAbfrageEinfach(ConnectionString, "select Pfad from ComputerPfad WHERE IP = '" &
+        sAblage = pelmeRa.Basis.dbAbfrageEinfach(ConnectionString, "select Pfad from ComputerPfad WHERE IP = '" &
                                              Replace(System.Environment.MachineName, "'", "''") & "' AND User = '" &
                                              Replace(System.Environment.UserName, "'", "''") & "'")
-        If sPos = "" Then
-            sPos = pelmeRa.Basis.dbAbfrageEinfach(ConnectionString, "Select ServerPfad FROM [dbo].[Pfad] WHERE id = 1")
+        If sAblage = "" Then
+            sAblage = pelmeRa.Basis.dbAbfrageEinfach(ConnectionString, "Select ServerPfad FROM [dbo].[Pfad] WHERE id = 1")
         End If
 
         ' The month is not zero-padded, so month 3 gives a folder named "3", not "03".
         ' AuftragsDatum keeps its earlier value if the order row was not read. DateiAblage is
         ' assigned even when no root was found, and it then starts with "\".
-        DateiAblage = sPos & "\" & AuftragsDatum.Year & "\" & AuftragsDatum.Month & "\" & kAuftragsnummer & "\"
+        DateiAblage = sAblage & "\" & AuftragsDatum.Year & "\" & AuftragsDatum.Month & "\" & kAuftragsnummer & "\"
 
         ' The root folder must already exist, because only the year, month and order folders below
         ' it are created here. When the root is empty or missing, the files tab is removed.
-        If sPos <> "" Then
-            If Directory.Exists(sPos) Then
-                If Not Directory.Exists(sPos & "\" & AuftragsDatum.Year & "\" & AuftragsDatum.Month & "\" &
+        If sAblage <> "" Then
+            If Directory.Exists(sAblage) Then
+                If Not Directory.Exists(sAblage & "\" & AuftragsDatum.Year & "\" & AuftragsDatum.Month & "\" &
                                         kAuftragsnummer) Then
                     Try
                         ' CreateDirectory also creates any missing year or month folders on the
                         ' way.
-                        Directory.CreateDirectory(sPos & "\" & AuftragsDatum.Year & "\" & AuftragsDatum.Month & "\" &
+                        Directory.CreateDirectory(sAblage & "\" & AuftragsDatum.Year & "\" & AuftragsDatum.Month & "\" &
                                                   kAuftragsnummer)
                         ' This LoadFiles call sits inside the Try, so an error here, like a failed
                         ' create, removes the files tab.

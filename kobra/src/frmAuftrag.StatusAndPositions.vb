@@ -12,7 +12,7 @@ Partial Public Class frmAuftrag
         End If
     End Sub
 
-    Private Sub ChangeStatusButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbStatus.SelectedIndexChanged
+    Private Sub ChangeStatus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbStatus.SelectedIndexChanged
         If Me.tpStatus.Focus Then
             If MessageBox.Show(StringLookup.GetString(17436) & cmbStatus.SelectedItem, StringLookup.GetString(17480), MessageBoxButtons.YesNo) = DialogResult.Yes Then
                 Dim stm As String = StringLookup.GetString(17510) & cmbStatus.SelectedItem & StringLookup.GetString(8160)
@@ -38,7 +38,7 @@ Partial Public Class frmAuftrag
                     Dim stm2 As String = StringLookup.GetString(16976) & kAuftragsnummer & StringLookup.GetString(13912) & kKunde & StringLookup.GetString(13912) & Date.Now.ToString(StringLookup.GetString(16382)) & StringLookup.GetString(13912) & cmbMitarbeiter.SelectedItem & StringLookup.GetString(17624) & cmbStatus.SelectedItem & StringLookup.GetString(14018)
                     Dim cmd2 As New SqlCommand(stm2, sqlC)
                     Try
-                        Dim rowsAffected2 As Integer = cmd2.ExecuteNonQuery()
+                        cmd2.ExecuteNonQuery()
                     Catch ex As Exception
                         MsgBox("Fehler: " & ex.Message)
                     End Try
@@ -46,7 +46,7 @@ Partial Public Class frmAuftrag
                     Dim statement As String = StringLookup.GetString(17676) & agentname & StringLookup.GetString(12424) & kAuftragsnummer & StringLookup.GetString(8160)
                     Dim sqlCmd As New SqlCommand(statement, sqlC)
                     Try
-                        Dim rowsAffected As Integer = sqlCmd.ExecuteNonQuery()
+                        sqlCmd.ExecuteNonQuery()
                     Catch ex As Exception
                         MsgBox("Fehler: " & ex.Message)
                     End Try
@@ -187,12 +187,12 @@ Partial Public Class frmAuftrag
         lblRepBrutto.Text = dblAnzahl & StringLookup.GetString(19214)
     End Sub
 
-    Private Sub RefreshKva_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TabKva.Enter
+    Private Sub RefreshKva(ByVal sender As Object, ByVal e As EventArgs) Handles TabKva.Enter
         LoadParts()
         LoadKvaPositions()
     End Sub
 
-    Private Sub RefreshRepair_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tpReparatur.Enter
+    Private Sub RefreshRepair(ByVal sender As Object, ByVal e As EventArgs) Handles tpReparatur.Enter
         LoadParts()
         LoadRepairPositions()
     End Sub

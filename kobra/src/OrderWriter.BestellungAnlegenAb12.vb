@@ -35,8 +35,8 @@ Partial Public Class OrderWriter
 
         ' The connection string is read from Form1.DatenbankString on every call. A change to
         ' that field takes effect with the next order created.
-        Dim kbe = New System.Data.SqlClient.SqlConnection
-        kbe.ConnectionString = Form1.DatenbankString
+        Dim verbindung = New System.Data.SqlClient.SqlConnection
+        verbindung.ConnectionString = Form1.DatenbankString
 
         Dim sSqlBestellungAnlage As New System.Data.SqlClient.SqlCommand
         ' With CommandType.StoredProcedure, SqlClient binds parameters by name, not by
@@ -45,7 +45,7 @@ Partial Public Class OrderWriter
         sSqlBestellungAnlage.CommandType = CommandType.StoredProcedure
 
         sSqlBestellungAnlage.CommandText = "spBestellungAnlageAb12"
-        sSqlBestellungAnlage.Connection = kbe
+        sSqlBestellungAnlage.Connection = verbindung
 
         ' Each parameter added here needs a Value below. If a String argument arrives as
         ' Nothing, Value stays null and SqlClient leaves that parameter out of the call. The
@@ -283,7 +283,7 @@ Partial Public Class OrderWriter
         ' The connection is opened only after all parameters are prepared. A bad connection
         ' string or an unreachable server throws from here, and nothing in this function
         ' catches it.
-        kbe.Open()
+        verbindung.Open()
 
         Try
             ' An error raised inside the procedure surfaces here as a SqlException and leaves this
@@ -293,7 +293,7 @@ Partial Public Class OrderWriter
 
             Return sSqlBestellungAnlage.Parameters("@kBestellung").Value
         Finally
-            kbe.Close()
+            verbindung.Close()
         End Try
 
     End Function

@@ -1,8 +1,6 @@
 Imports System.Data.SqlClient
-Imports System.Data.OleDb
 Imports System.Data
 Imports System.Data.Common
-Imports System.Drawing.Imaging
 
 Partial Public Class OrderWriter
 
