@@ -21,8 +21,6 @@ Partial Public Class frmAuftrag
             'Auftrag gewählt
             '-> Die Auftragsdaten werden aktualisiert
 
-            Dim internal1 As New Internal
-            Dim JTLWAWI As New OrderWriter
 
             'Zubehör 1
             Dim zub1 As String
@@ -149,7 +147,6 @@ Partial Public Class frmAuftrag
             End If
 
             Dim internal2 As New Internal
-            Dim JTLWAWI2 As New OrderWriter
             status = internal2.SQLAbfrage1(StringLookup.GetString(13312), StringLookup.GetString(13334), StringLookup.GetString(8946), StringLookup.GetString(8608))
             Dim laenderid As String = internal2.SQLAbfrage1(StringLookup.GetString(13372), StringLookup.GetString(13384), StringLookup.GetString(8902), StringLookup.GetString(8160) + Land + StringLookup.GetString(8160))
 

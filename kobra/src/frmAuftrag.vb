@@ -64,8 +64,6 @@ Partial Public Class frmAuftrag
     Friend WithEvents Button2 As Button
     Friend WithEvents Button3 As Button
 
-    Private _cachedText As String
-
     'Daten des Auftrags
     Public kKundennummer As String
     ''' <summary>
