@@ -9,7 +9,7 @@ Partial Public Class frmAuftrag
         Dim qry As String
         Dim sqlCmd As SqlCommand
 
-        Dim dt As SqlDataReader
+        Dim reader As SqlDataReader
 
         '----------------------------------------------------------
         'Alle Zusatzfelder und Positionsfelder leeren
@@ -63,11 +63,11 @@ Partial Public Class frmAuftrag
                 sqlCmd = New SqlCommand(qry, sqlCnn)
                 sqlCnn.Open()
 
-                dt = sqlCmd.ExecuteReader()
+                reader = sqlCmd.ExecuteReader()
 
-                While dt.Read()
+                While reader.Read()
 
-                    mitarbeiter = dt("vorname") & " " & dt("nachname")
+                    mitarbeiter = reader("vorname") & " " & reader("nachname")
 
                     ' Each name goes into all four lists in the same order, so one index picks the
                     ' same person in every list.
